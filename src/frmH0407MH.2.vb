@@ -100,7 +100,7 @@ Partial Public Class frmH0407MH
         mblnModeASP = False
         ' GetVersionInfo throws if clsCommDB.dll is not in gstrAPL_PATH, so loading the form then
         ' fails.
-        Dim vinfo As System.Diagnostics.FileVersionInfo = System.Diagnostics.FileVersionInfo.GetVersionInfo(gstrAPL_PATH & "\clsCommDB.dll")
+        Dim vinfo As System.Diagnostics.FileVersionInfo = System.Diagnostics.FileVersionInfo.GetVersionInfo(IO.Path.Combine(gstrAPL_PATH, "clsCommDB.dll"))
         If Val(vinfo.ProductVersion.Replace(".", String.Empty)) >= 2050 Then
             If gobjCommDB.gintSYS_TYPE = 1 Then mblnModeASP = True    'ASP版
         End If

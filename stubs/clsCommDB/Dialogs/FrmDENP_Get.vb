@@ -1,0 +1,123 @@
+' Stand-in for the maker's slip search dialog FrmDENP_Get.mFrmDENP_Get, written for this project.
+' Lists the live transfer slips (IDOTZ lines with DELDATE = 0 and BGYO = 0, one row per slip key)
+' of the company that fit the inputs (0 = any) and hands back the chosen slip's key. The form is
+' reused: every show clears the outputs and queries again.
+Namespace Global.FrmDENP_Get
+
+    Public Class mFrmDENP_Get
+        Inherits Form
+
+        Public mcnnMate As Mono.Data.Sqlite.SqliteConnection
+        ' Taken but not used for the search: gintInMode, gintInDenpNo, gintIn店舗in, gblnInBUDUMI,
+        ' gdtbSIIRE, gdtbBUMON.
+        Public gintInMode As Integer
+        Public gintInDenpNo As Integer
+        Public gintInIKaisya As Integer
+        Public gintIn区分 As Integer
+        Public gintIn処理日付 As Integer
+        Public gintIn伝票日付 As Integer
+        Public gintIn店舗 As Integer
+        Public glngIn担当者 As Long
+        Public gintIn伝票番号 As Integer
+        Public gintIn店舗in As Integer
+        Public gblnInBUDUMI As Boolean
+        ''' <summary>Comma list of the allowed 振替種別 (FRKUBN of a slip's first line); "" = any.</summary>
+        Public gstrIn振替種別 As String = ""
+        Public gdtbTENPO As DataTable       ' CD, NM
+        Public gdtbSIIRE As DataTable
+        Public gdtbTANTO As DataTable
+        Public gdtbBUMON As DataTable
+        Public gdtbSNAME As DataTable       ' MAIN, SUB, NM
+
+        Public gblnOutFlag As Boolean
+        Public gintOut区分 As Integer
+        Public gintOut処理日付 As Integer
+        Public gintOut伝票日付 As Integer
+        Public glngOut振替 As Long
+        Public gintOut伝票番号 As Integer
+        Public gintOut店舗 As Integer
+        Public gintOut連番 As Integer
+
+        Private dgvList As DataGridView
+
+        Public Sub New()
+            Dim btnOK As Button = clsCommDB.modDlgKit.DlgSetup(Me, "伝票検索", 760, 440, "決定")
+            AddHandler btnOK.Click, AddressOf subChoose
+            dgvList = clsCommDB.modDlgKit.DlgGrid(Me)
+            AddHandler dgvList.CellDoubleClick, Sub(s, e) If e.RowIndex >= 0 Then subChoose(s, e)
+        End Sub
+
+        Protected Overrides Sub OnVisibleChanged(e As EventArgs)
+            MyBase.OnVisibleChanged(e)
+            If Not Visible Then Exit Sub
+            gblnOutFlag = False
+            gintOut区分 = 0 : gintOut処理日付 = 0 : gintOut伝票日付 = 0 : glngOut振替 = 0
+            gintOut伝票番号 = 0 : gintOut店舗 = 0 : gintOut連番 = 0
+            subList()
+            ActiveControl = dgvList
+        End Sub
+
+        Private Sub subList()
+            Dim vals As New List(Of Object) From {gintInIKaisya, gintIn区分, gintIn処理日付, gintIn伝票日付, gintIn店舗, gintIn伝票番号, glngIn担当者}
+            Dim strIn As String = ""
+            For Each strCD As String In If(gstrIn振替種別, "").Split(","c)
+                If strCD.Trim = "" Then Continue For
+                strIn &= If(strIn = "", "", ", ") & "@p" & vals.Count
+                vals.Add(CLng(Val(strCD)))
+            Next
+            ' SQLite takes the bare columns FRKUBN and TANTO from the row holding MIN(GYO): the first line.
+            Dim strSQL As String =
+                "SELECT * FROM (SELECT KAISYA, S_DATE, TENPO, SEQ, KUBN, DDATE, DENP, MIN(GYO) AS GYO, FRKUBN, TANTO, SUM(KOSU) AS KOSU" &
+                " FROM IDOTZ WHERE KAISYA = @p0 AND DELDATE = 0 AND BGYO = 0 AND (@p1 = 0 OR KUBN = @p1)" &
+                " AND (@p2 = 0 OR S_DATE = @p2) AND (@p3 = 0 OR DDATE = @p3) AND (@p4 = 0 OR TENPO = @p4) AND (@p5 = 0 OR DENP = @p5)" &
+                " GROUP BY KAISYA, S_DATE, TENPO, SEQ, KUBN, DDATE, DENP)" &
+                " WHERE (@p6 = 0 OR TANTO = @p6)" & If(strIn = "", "", " AND FRKUBN IN (" & strIn & ")") &
+                " ORDER BY S_DATE DESC, DDATE DESC, DENP DESC, SEQ DESC"
+            Dim dtb As DataTable = clsCommDB.modDlgKit.DlgQuery(mcnnMate, strSQL, vals.ToArray)
+            For Each strCol As String In {"処理日付", "伝票日付", "店舗", "振替種別", "担当者"}
+                dtb.Columns.Add(strCol, GetType(String))
+            Next
+            For Each drw As DataRow In dtb.Rows
+                drw("処理日付") = Format(CLng(drw("S_DATE")), "0000/00/00")
+                drw("伝票日付") = Format(CLng(drw("DDATE")), "0000/00/00")
+                drw("店舗") = drw("TENPO").ToString & " " & clsCommDB.modDlgKit.DlgName(gdtbTENPO, CLng(drw("TENPO")))
+                drw("振替種別") = drw("FRKUBN").ToString & " " &
+                    clsCommDB.modDlgKit.DlgName(gdtbSNAME, CLng(drw("FRKUBN")), If(CInt(drw("KUBN")) = 12, 10, 9))
+                drw("担当者") = clsCommDB.modDlgKit.DlgName(gdtbTANTO, CLng(drw("TANTO")))
+            Next
+            dgvList.DataSource = dtb
+            For Each col As DataGridViewColumn In dgvList.Columns
+                col.Visible = False
+            Next
+            Dim strShow() As String = {"処理日付", "伝票日付", "DENP", "店舗", "振替種別", "担当者", "KOSU"}
+            For i As Integer = 0 To strShow.Length - 1
+                dgvList.Columns(strShow(i)).Visible = True
+                dgvList.Columns(strShow(i)).DisplayIndex = i
+            Next
+            dgvList.Columns("DENP").HeaderText = "伝票番号"
+            dgvList.Columns("KOSU").HeaderText = "数量"
+            dgvList.Columns("KOSU").DefaultCellStyle.Format = "#,0.##"
+            dgvList.Columns("KOSU").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        End Sub
+
+        Private Sub subChoose(sender As Object, e As EventArgs)
+            Dim drw As DataGridViewRow = clsCommDB.modDlgKit.DlgRow(dgvList)
+            If drw Is Nothing Then Exit Sub
+            gintOut区分 = CInt(drw.Cells("KUBN").Value)
+            gintOut処理日付 = CInt(drw.Cells("S_DATE").Value)
+            gintOut伝票日付 = CInt(drw.Cells("DDATE").Value)
+            glngOut振替 = CLng(drw.Cells("FRKUBN").Value)
+            gintOut伝票番号 = CInt(drw.Cells("DENP").Value)
+            gintOut店舗 = CInt(drw.Cells("TENPO").Value)
+            gintOut連番 = CInt(drw.Cells("SEQ").Value)
+            gblnOutFlag = True
+            DialogResult = DialogResult.OK
+        End Sub
+
+        Protected Overrides Function ProcessCmdKey(ByRef msg As Message, keyData As Keys) As Boolean
+            Return clsCommDB.modDlgKit.DlgKey(Me, keyData) OrElse MyBase.ProcessCmdKey(msg, keyData)
+        End Function
+
+    End Class
+
+End Namespace
