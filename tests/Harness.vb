@@ -93,9 +93,15 @@ Public Module Ui
             End Sub)
     End Sub
 
-    ''' <summary>Types keys (SendKeys syntax) into the focused control and lets them be handled.</summary>
+    ''' <summary>Presses keys with xdotool (e.g. "type 123", "key Return") over the top form and lets them be handled.</summary>
     Public Sub Keys(strKeys As String)
-        Run(Sub() SendKeys.SendWait(strKeys))
+        Dim pt As Point = Run(Function()
+                                  Dim frm = Application.OpenForms.Cast(Of Form)().Last(Function(f) f.Visible)
+                                  Return frm.PointToScreen(New Point(frm.ClientSize.Width \ 2, 4))
+                              End Function)
+        Process.Start("xdotool", "mousemove " & pt.X & " " & pt.Y).WaitForExit()
+        Pump(50)
+        Process.Start("xdotool", strKeys).WaitForExit()
         Pump()
     End Sub
 

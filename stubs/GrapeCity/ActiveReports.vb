@@ -8,7 +8,7 @@ Namespace Global.GrapeCity.ActiveReports
         Inherits System.ComponentModel.Component
 
         Public Property DataSource As Object
-        Public ReadOnly Property Document As New Document.SectionDocument
+        Public ReadOnly Property Document As New Global.GrapeCity.ActiveReports.Document.SectionDocument
 
         ''' <summary>Builds the document from DataSource (no page layout in this stand-in yet).</summary>
         Public Sub Run()

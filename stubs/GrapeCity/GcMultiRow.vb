@@ -16,7 +16,7 @@
 Namespace Global.GrapeCity.Win.MultiRow
 
     Public Class GcMultiRow
-        Inherits UserControl
+        Inherits Control
         Implements System.ComponentModel.ISupportInitialize
 
         Public Event CellEnter As EventHandler(Of CellEventArgs)
@@ -34,6 +34,7 @@ Namespace Global.GrapeCity.Win.MultiRow
         Private mScrollBars As ScrollBars = ScrollBars.Both
         Private mActive As Boolean              ' the focus is inside the grid
         Private mEditor As Control              ' the editing control shown, or Nothing
+        Private mEditorCell As Cell             ' the cell it was loaded from
         Private mValidating As Boolean          ' inside CellValidating: value writes leave the editor alone
         Private mSwitching As Boolean           ' focus parked on the grid while editors change
         Private mInScroll As Boolean
@@ -52,9 +53,7 @@ Namespace Global.GrapeCity.Win.MultiRow
 
         Public Sub New()
             Rows = mRows.AsReadOnly()
-            SetStyle(ControlStyles.Selectable, True)
             DoubleBuffered = True
-            BorderStyle = BorderStyle.FixedSingle
             BackColor = SystemColors.AppWorkspace
             mScroll.TabStop = False
             For Each ed As Control In {mNumEditor, mTextEditor}
@@ -285,8 +284,6 @@ Namespace Global.GrapeCity.Win.MultiRow
             Dim st = c.mStyle
             Dim back = If(st.BackColor.IsEmpty, SystemColors.Window, st.BackColor)
             Dim fore = If(st.ForeColor.IsEmpty, ForeColor, st.ForeColor)
-            If Not Enabled AndAlso Not st.DisabledBackColor.IsEmpty Then back = st.DisabledBackColor
-            If Not Enabled AndAlso Not st.DisabledForeColor.IsEmpty Then fore = st.DisabledForeColor
             Dim alt = AlternatingRowsDefaultCellStyle
             If row Mod 2 = 1 AndAlso Not st.GradientStyleSet AndAlso Not TypeOf c Is RowHeaderCell AndAlso
                alt.GradientStyle <> GradientStyle.None AndAlso alt.GradientColors IsNot Nothing AndAlso alt.GradientColors.Length > 0 Then
@@ -303,12 +300,12 @@ Namespace Global.GrapeCity.Win.MultiRow
                 ControlPaint.DrawCheckBox(g, box, If(DirectCast(c, CheckBoxCell).Checked, ButtonState.Checked, ButtonState.Normal) Or
                                                    If(mReadOnly, ButtonState.Inactive, ButtonState.Normal))
             Else
-                Dim flags = TextFormatFlags.VerticalCenter Or TextFormatFlags.NoPrefix
+                Dim flags = TextFormatFlags.VerticalCenter Or TextFormatFlags.NoPrefix Or TextFormatFlags.SingleLine
                 Select Case st.TextAlign
                     Case MultiRowContentAlignment.MiddleRight : flags = flags Or TextFormatFlags.Right
                     Case MultiRowContentAlignment.MiddleCenter : flags = flags Or TextFormatFlags.HorizontalCenter
                 End Select
-                If TypeOf c Is ColumnHeaderCell AndAlso st.WordWrap = MultiRowTriState.True Then flags = flags Or TextFormatFlags.WordBreak
+                If TypeOf c Is ColumnHeaderCell AndAlso st.WordWrap = MultiRowTriState.True Then flags = flags And Not TextFormatFlags.SingleLine Or TextFormatFlags.WordBreak
                 TextRenderer.DrawText(g, c.DisplayText(row), If(st.Font, Font), Rectangle.Inflate(rc, -2, 0), fore, flags)
             End If
             g.DrawRectangle(Pens.LightGray, rc.X, rc.Y, rc.Width - 1, rc.Height - 1)
@@ -374,13 +371,18 @@ Namespace Global.GrapeCity.Win.MultiRow
         Private Sub ShowEditor()
             Dim c = CurrentCell
             Dim ed As Control = Nothing
-            If mActive AndAlso c IsNot Nothing AndAlso Not mReadOnly AndAlso Not c.ReadOnly Then
+            If Active AndAlso c IsNot Nothing AndAlso Not mReadOnly AndAlso Not c.ReadOnly Then
                 If TypeOf c Is NumericUpDownCell Then ed = mNumEditor
                 If TypeOf c Is TextBoxCell Then ed = mTextEditor
             End If
             If ed IsNot mEditor Then HideEditor()
             If ed Is Nothing Then Return
+            If ed Is mEditor AndAlso c Is mEditorCell AndAlso ed.Visible Then
+                If Not ed.ContainsFocus Then ed.Focus()
+                Return
+            End If
             mEditor = ed
+            mEditorCell = c
             LoadEditor()
             PlaceEditor()
             ed.Visible = True
@@ -397,15 +399,16 @@ Namespace Global.GrapeCity.Win.MultiRow
         Private Sub PlaceEditor()
             If mEditor Is Nothing OrElse mCurRow < 0 Then Return
             Dim c = CurrentCell
-            mEditor.SetBounds(c.Location.X, (mCurRow - mTop) * RowHeight + c.Location.Y, c.Size.Width, c.Size.Height)
+            mEditor.SetBounds(c.Location.X + 3, (mCurRow - mTop) * RowHeight + c.Location.Y + 2, c.Size.Width - 6, c.Size.Height - 4)
         End Sub
 
-        ''' <summary>Hides the editing control; its focus goes to the grid itself.</summary>
+        ''' <summary>Hides the editing control; while the grid is active its focus goes to the grid itself.</summary>
         Private Sub HideEditor()
             If mEditor Is Nothing Then Return
             Dim ed = mEditor
             mEditor = Nothing
-            If ed.ContainsFocus Then
+            mEditorCell = Nothing
+            If Active AndAlso ed.ContainsFocus Then
                 mSwitching = True
                 Focus()
                 mSwitching = False
@@ -510,15 +513,23 @@ Namespace Global.GrapeCity.Win.MultiRow
             If Not mSwitching AndAlso mEditor IsNot Nothing Then mEditor.Focus()
         End Sub
 
-        Protected Overrides Sub OnValidating(e As System.ComponentModel.CancelEventArgs)
-            MyBase.OnValidating(e)
-            If Not e.Cancel AndAlso Not ValidateCurrent() Then e.Cancel = True
-        End Sub
+        ''' <summary>The focus is in the grid (or entering it: Enter comes before the focus moves).</summary>
+        Private ReadOnly Property Active As Boolean
+            Get
+                Return mActive OrElse ContainsFocus
+            End Get
+        End Property
 
+        ' Leave comes before Validating, so the editor is only hidden once the focus has gone.
         Protected Overrides Sub OnLeave(e As EventArgs)
             MyBase.OnLeave(e)
             mActive = False
-            HideEditor()
+            If IsHandleCreated Then BeginInvoke(New MethodInvoker(Sub() If Not IsDisposed AndAlso Not Active Then HideEditor()))
+        End Sub
+
+        Protected Overrides Sub OnValidating(e As System.ComponentModel.CancelEventArgs)
+            MyBase.OnValidating(e)
+            If Not e.Cancel AndAlso Not ValidateCurrent() Then e.Cancel = True
         End Sub
 
 #End Region
@@ -536,6 +547,18 @@ Namespace Global.GrapeCity.Win.MultiRow
     ''' <summary>The editing control of a NumericUpDownCell, set up from the cell's range and format.</summary>
     Public Class NumericUpDownEditingControl
         Inherits NumericUpDown
+
+        ''' <summary>No border and no spin buttons (the template hides them while editing). Mono's
+        ''' NumericUpDown does not pass its text box's double click on, so it is passed on here.</summary>
+        Public Sub New()
+            BorderStyle = BorderStyle.None
+            For Each c As Control In Controls
+                If Not TypeOf c Is TextBox Then c.Visible = False
+                If TypeOf c Is TextBox AndAlso Type.GetType("Mono.Runtime") IsNot Nothing Then
+                    AddHandler c.DoubleClick, Sub(s, e) OnDoubleClick(e)
+                End If
+            Next
+        End Sub
 
         Friend Sub Setup(c As NumericUpDownCell)
             Minimum = Decimal.MinValue
@@ -567,6 +590,10 @@ Namespace Global.GrapeCity.Win.MultiRow
     ''' <summary>The editing control of a TextBoxCell.</summary>
     Public Class TextBoxEditingControl
         Inherits TextBox
+
+        Public Sub New()
+            BorderStyle = BorderStyle.None
+        End Sub
 
         Friend Sub Setup(c As TextBoxCell)
             MaxLength = c.MaxLength

@@ -63,7 +63,7 @@ Namespace Global.clsCommDB
             For i As Integer = 0 To rdr.FieldCount - 1
                 cols(rdr.GetName(i)) = i
             Next
-            Dim box As Object = item
+            Dim box As ValueType = item     ' ValueType, not Object: VB copies boxed values held in Object
             For Each f In GetType(T).GetFields()
                 Dim i As Integer
                 If cols.TryGetValue(ColumnOf(f.Name, aliases), i) AndAlso Not rdr.IsDBNull(i) Then
@@ -88,7 +88,7 @@ Namespace Global.clsCommDB
 
         ''' <summary>A structure with every string field "" instead of Nothing.</summary>
         Friend Shared Function Cleared(Of T As Structure)() As T
-            Dim box As Object = New T
+            Dim box As ValueType = New T
             For Each f In GetType(T).GetFields()
                 If f.FieldType Is GetType(String) Then f.SetValue(box, "")
             Next

@@ -74,30 +74,31 @@ Namespace Global.FrmDENP_Get
                 " WHERE (@p6 = 0 OR TANTO = @p6)" & If(strIn = "", "", " AND FRKUBN IN (" & strIn & ")") &
                 " ORDER BY S_DATE DESC, DDATE DESC, DENP DESC, SEQ DESC"
             Dim dtb As DataTable = clsCommDB.modDlgKit.DlgQuery(mcnnMate, strSQL, vals.ToArray)
-            For Each strCol As String In {"処理日付", "伝票日付", "店舗", "振替種別", "担当者"}
-                dtb.Columns.Add(strCol, GetType(String))
+            ' The list shows these columns in this order (widths in pixels, 0 = fill); the key stays hidden.
+            Dim strCols() As String = {"処理日付", "伝票日付", "伝票番号", "店舗", "振替種別", "担当者", "数量"}
+            Dim intWidth() As Integer = {90, 90, 80, 140, 150, 0, 70}
+            Dim dtbView As New DataTable
+            For Each strCol As String In strCols
+                dtbView.Columns.Add(strCol, If(strCol = "数量", GetType(Decimal), GetType(String)))
+            Next
+            For Each strCol As String In {"KUBN", "S_DATE", "DDATE", "FRKUBN", "DENP", "TENPO", "SEQ"}
+                dtbView.Columns.Add(strCol, GetType(Long))
             Next
             For Each drw As DataRow In dtb.Rows
-                drw("処理日付") = Format(CLng(drw("S_DATE")), "0000/00/00")
-                drw("伝票日付") = Format(CLng(drw("DDATE")), "0000/00/00")
-                drw("店舗") = drw("TENPO").ToString & " " & clsCommDB.modDlgKit.DlgName(gdtbTENPO, CLng(drw("TENPO")))
-                drw("振替種別") = drw("FRKUBN").ToString & " " &
-                    clsCommDB.modDlgKit.DlgName(gdtbSNAME, CLng(drw("FRKUBN")), If(CInt(drw("KUBN")) = 12, 10, 9))
-                drw("担当者") = clsCommDB.modDlgKit.DlgName(gdtbTANTO, CLng(drw("TANTO")))
+                dtbView.Rows.Add(Format(CLng(drw("S_DATE")), "0000/00/00"), Format(CLng(drw("DDATE")), "0000/00/00"), drw("DENP").ToString,
+                    drw("TENPO").ToString & " " & clsCommDB.modDlgKit.DlgName(gdtbTENPO, CLng(drw("TENPO"))),
+                    drw("FRKUBN").ToString & " " & clsCommDB.modDlgKit.DlgName(gdtbSNAME, CLng(drw("FRKUBN")), If(CInt(drw("KUBN")) = 12, 10, 9)),
+                    clsCommDB.modDlgKit.DlgName(gdtbTANTO, CLng(drw("TANTO"))), CDec(drw("KOSU")),
+                    drw("KUBN"), drw("S_DATE"), drw("DDATE"), drw("FRKUBN"), drw("DENP"), drw("TENPO"), drw("SEQ"))
             Next
-            dgvList.DataSource = dtb
-            For Each col As DataGridViewColumn In dgvList.Columns
-                col.Visible = False
+            dgvList.DataSource = dtbView
+            For i As Integer = 0 To dgvList.Columns.Count - 1
+                dgvList.Columns(i).Visible = i < strCols.Length
+                If i < strCols.Length AndAlso intWidth(i) > 0 Then dgvList.Columns(i).Width = intWidth(i)
             Next
-            Dim strShow() As String = {"処理日付", "伝票日付", "DENP", "店舗", "振替種別", "担当者", "KOSU"}
-            For i As Integer = 0 To strShow.Length - 1
-                dgvList.Columns(strShow(i)).Visible = True
-                dgvList.Columns(strShow(i)).DisplayIndex = i
-            Next
-            dgvList.Columns("DENP").HeaderText = "伝票番号"
-            dgvList.Columns("KOSU").HeaderText = "数量"
-            dgvList.Columns("KOSU").DefaultCellStyle.Format = "#,0.##"
-            dgvList.Columns("KOSU").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            dgvList.Columns("担当者").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
+            dgvList.Columns("数量").DefaultCellStyle.Format = "#,0.##"
+            dgvList.Columns("数量").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         End Sub
 
         Private Sub subChoose(sender As Object, e As EventArgs)

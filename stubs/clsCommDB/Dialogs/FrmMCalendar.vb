@@ -15,6 +15,17 @@ Namespace Global.FrmMCalendar
         Public Sub New()
             mclMCalender1 = New MonthCalendar With {.Name = "mclMCalender1", .MaxSelectionCount = 1, .Location = New Point(4, 4)}
             Controls.Add(mclMCalender1)
+            ' Mono draws no day numbers when a text line is taller than Font.Height (it is, for some
+            ' fonts and sizes): enlarge the calendar's font a little until a line fits.
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then
+                Using bmp As New Bitmap(1, 1), g As Graphics = Graphics.FromImage(bmp)
+                    Dim fnt As Font = mclMCalender1.Font
+                    Do While g.MeasureString("30", fnt).Height > fnt.Height AndAlso fnt.Size < 20
+                        fnt = New Font(fnt.FontFamily, fnt.Size + 0.25F)
+                    Loop
+                    mclMCalender1.Font = fnt
+                End Using
+            End If
             Dim btnOK As Button = clsCommDB.modDlgKit.DlgSetup(Me, "年月日の選択", 240, 220, "OK")
             StartPosition = FormStartPosition.Manual        ' the caller places it under its text box
             FormBorderStyle = FormBorderStyle.FixedDialog
@@ -27,7 +38,7 @@ Namespace Global.FrmMCalendar
             MyBase.OnVisibleChanged(e)
             If Not Visible Then Exit Sub
             mblnOutFlag = False
-            mclMCalender1.FirstDayOfWeek = CType((Ini週開始曜日 + 6) Mod 7, Day)   ' Day: Monday = 0 … Sunday = 6
+            mclMCalender1.FirstDayOfWeek = CType(((Ini週開始曜日 Mod 7) + 13) Mod 7, Day)   ' Day: Monday = 0 … Sunday = 6
             mclMCalender1.SetDate(mclMCalender1.SelectionEnd.Date)                 ' start = end, and in view
             ClientSize = New Size(Math.Max(240, mclMCalender1.Width + 8), mclMCalender1.Height + 8 + 38)
             ActiveControl = mclMCalender1

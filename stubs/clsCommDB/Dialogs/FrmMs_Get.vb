@@ -95,6 +95,7 @@ Namespace Global.FrmMs_Get
                 strSQL & " AND CD BETWEEN @p1 AND @p2 ORDER BY CD", mintInKaisya, lngFrom, lngTo, mintInMasterSub)
             dgvList.DataSource = dtb
             dgvList.Columns("CD").HeaderText = "コード"
+            dgvList.Columns("CD").Width = 100
             dgvList.Columns("NM").HeaderText = "名称"
             dgvList.Columns("NM").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
         End Sub

@@ -29,7 +29,7 @@ Namespace Global.frmSYOHN_SELECT
         Private txtFilter As TextBox
 
         Public Sub New()
-            Dim btnOK As Button = clsCommDB.modDlgKit.DlgSetup(Me, "商品検索", 640, 460, "決定")
+            Dim btnOK As Button = clsCommDB.modDlgKit.DlgSetup(Me, "商品検索", 760, 460, "決定")
             AddHandler btnOK.Click, AddressOf subChoose
             Dim pnl As New Panel With {.Name = "pnlFilter", .Dock = DockStyle.Top, .Height = 32}
             txtFilter = New TextBox With {.Name = "txtFilter", .Location = New Point(150, 5), .Width = 250}
@@ -58,8 +58,10 @@ Namespace Global.frmSYOHN_SELECT
                 mintInKaisya, If(mintSyohnTenpoLock = 1, 0, mintInTENPO), txtFilter.Text.Trim)
             dgvList.DataSource = dtb
             Dim strHead() As String = {"コード", "商品名", "品番", "原単価", "売単価", "原単価(税込)", "売単価(税込)"}
+            Dim intWidth() As Integer = {115, 210, 100, 70, 70, 90, 90}
             For i As Integer = 0 To strHead.Length - 1
                 dgvList.Columns(i).HeaderText = strHead(i)
+                dgvList.Columns(i).Width = intWidth(i)
                 If i >= 3 Then dgvList.Columns(i).DefaultCellStyle.Format = "#,0.##"
                 If i >= 3 Then dgvList.Columns(i).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             Next

@@ -46,8 +46,7 @@ Namespace Global.clsCommDB
         Friend Function DlgGrid(frm As Form) As DataGridView
             Dim dgv As New DataGridView With {.Name = "dgvList", .Dock = DockStyle.Fill, .ReadOnly = True,
                 .AllowUserToAddRows = False, .AllowUserToDeleteRows = False, .AllowUserToResizeRows = False,
-                .RowHeadersVisible = False, .MultiSelect = False, .SelectionMode = DataGridViewSelectionMode.FullRowSelect,
-                .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells, .StandardTab = True}
+                .RowHeadersVisible = False, .MultiSelect = False, .SelectionMode = DataGridViewSelectionMode.FullRowSelect, .StandardTab = True}
             frm.Controls.Add(dgv)
             dgv.BringToFront()      ' docked last, so it fills what the other docked panels leave
             Return dgv
