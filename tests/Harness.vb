@@ -95,11 +95,17 @@ Public Module Ui
 
     ''' <summary>Presses keys with xdotool (e.g. "type 123", "key Return") over the top form and lets them be handled.</summary>
     Public Sub Keys(strKeys As String)
-        Dim pt As Point = Run(Function()
-                                  Dim frm = Application.OpenForms.Cast(Of Form)().Last(Function(f) f.Visible)
-                                  Return frm.PointToScreen(New Point(frm.ClientSize.Width \ 2, 4))
-                              End Function)
-        Process.Start("xdotool", "mousemove " & pt.X & " " & pt.Y).WaitForExit()
+        Dim h As IntPtr = Run(Function() Application.OpenForms.Cast(Of Form)().Last(Function(f) f.Visible).Handle)
+        Process.Start("xdotool", "windowfocus --sync " & h.ToInt64()).WaitForExit()
+        Run(Sub()
+                Dim frm = Application.OpenForms.Cast(Of Form)().Last(Function(f) f.Visible)
+                Dim ctl As Control = frm.ActiveControl
+                Do While TypeOf ctl Is ContainerControl AndAlso CType(ctl, ContainerControl).ActiveControl IsNot Nothing
+                    ctl = CType(ctl, ContainerControl).ActiveControl
+                Loop
+                frm.Activate()
+                If ctl IsNot Nothing AndAlso Not ctl.Focused Then ctl.Focus()
+            End Sub)
         Pump(50)
         Process.Start("xdotool", strKeys).WaitForExit()
         Pump()

@@ -69,8 +69,9 @@ Namespace Global.cntFkeyPanel
             Return If(mblnShift AndAlso n <= 12, n + 12, n)
         End Function
 
-        Protected Overrides Sub OnResize(ByVal e As EventArgs)
-            MyBase.OnResize(e)
+        ' Laid out after the form's scaling too, so the children are not scaled twice.
+        Protected Overrides Sub OnLayout(ByVal e As LayoutEventArgs)
+            MyBase.OnLayout(e)
             If mbtnKey(11) IsNot Nothing Then subLayout()
         End Sub
 

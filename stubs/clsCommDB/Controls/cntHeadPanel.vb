@@ -31,18 +31,19 @@ Namespace Global.cntHaedPanel
             subLayout()
         End Sub
 
-        Protected Overrides Sub OnResize(ByVal e As EventArgs)
-            MyBase.OnResize(e)
+        ' Laid out after the form's scaling too, so the children are not scaled twice.
+        Protected Overrides Sub OnLayout(ByVal e As LayoutEventArgs)
+            MyBase.OnLayout(e)
             If mlblName(9) IsNot Nothing Then subLayout()
         End Sub
 
-        ' Program id and version top left, title centred, store/terminal/staff along the bottom.
+        ' Program id and version top left, title centred, store/terminal/staff along the bottom right.
         Private Sub subLayout()
             mlblName(1).SetBounds(8, 8, 120, 20)
             mlblName(2).SetBounds(8, 30, 120, 20)
             mlblName(0).SetBounds(140, 6, Math.Max(10, Width - 280), 48)
-            Dim intX() As Integer = {8, 88, 170, 250, Width - 420, Width - 350, Width - 280}
-            Dim intW() As Integer = {78, 70, 78, 50, 68, 68, 272}
+            Dim intX() As Integer = {Width - 720, Width - 640, Width - 570, Width - 490, Width - 420, Width - 350, Width - 280}
+            Dim intW() As Integer = {78, 68, 78, 68, 68, 68, 272}
             For i As Integer = 0 To 6
                 mlblName(i + 3).SetBounds(intX(i), 64, intW(i), 24)
             Next
