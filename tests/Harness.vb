@@ -108,7 +108,7 @@ Public Module Ui
             End Sub)
         Pump(50)
         Process.Start("xdotool", strKeys).WaitForExit()
-        Pump()
+        Pump(300)
     End Sub
 
     Public Function Find(Of T As Control)(parent As Control, name As String) As T
