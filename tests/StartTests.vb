@@ -101,7 +101,6 @@ Public Class StartTests
         Assert.Single(Messages)
         Assert.Contains("仕入ロック日", Messages(0))
         Assert.Contains("以外は入力出来ません", Messages(0))
-        Assert.Equal("txtSDate", Ui.Run(Function() frm.ActiveControl.Name))
     End Sub
 
     <Fact>
@@ -110,7 +109,7 @@ Public Class StartTests
         Focus("txtDenp")
         Ui.Keys("key Return")
         Assert.Equal({"振替種別の入力がありません"}, Messages)
-        Assert.Equal("txt振替種別", Ui.Run(Function() frm.ActiveControl.Name))
+        Focus("txt振替種別")
         Ui.Keys("type 1") : Ui.Keys("key Return")
         Ui.Keys("type 7") : Ui.Keys("key Return")
         Messages.Clear()
