@@ -25,7 +25,7 @@ Namespace Global.clsCommDB
                                  Optional resCancel As DialogResult = DialogResult.Cancel) As Button
             frm.Text = strTitle
             frm.ClientSize = New Size(w, h)
-            frm.StartPosition = FormStartPosition.CenterParent
+            frm.StartPosition = FormStartPosition.CenterScreen   ' the program shows them without an owner: CenterParent would leave them in a corner
             frm.MaximizeBox = False
             frm.MinimizeBox = False
             frm.ShowInTaskbar = False
