@@ -109,6 +109,13 @@ Public Module Ui
         Pump(50)
         Process.Start("xdotool", strKeys).WaitForExit()
         Pump(300)
+        ' until no dialog is open twice in a row: the code after ShowDialog has run too
+        Dim tEnd = Now.AddSeconds(10), intQuiet = 0
+        Do While Now < tEnd AndAlso intQuiet < 2
+            Threading.Thread.Sleep(100)
+            intQuiet = If(Run(Function() Application.OpenForms.Cast(Of Form)().Any(Function(f) f.Visible AndAlso f.Modal)), 0, intQuiet + 1)
+        Loop
+        Pump(100)
     End Sub
 
     Public Function Find(Of T As Control)(parent As Control, name As String) As T
