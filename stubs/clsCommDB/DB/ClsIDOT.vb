@@ -321,7 +321,8 @@ Namespace Global.ClsIDOT
 #Region "SQL"
         ''' <summary>Runs the program's Oracle-flavoured SELECT (see fncToSQLite) and replaces dtb's
         ''' rows with its result. Columns dtb lacks are added: Decimal for numbers (as Oracle's
-        ''' NUMBER), String otherwise; text longer than a column's MaxLength is cut to fit.
+        ''' NUMBER), String otherwise, judged by the first value - so none is added from a result
+        ''' without rows; text longer than a column's MaxLength is cut to fit.
         ''' Returns the row count, negative on error.</summary>
         Public Function FncSQL_DataTable_EXEC(ByVal strSQL As String, ByRef dtb As DataTable) As Integer
             Try
@@ -340,7 +341,7 @@ Namespace Global.ClsIDOT
 
                 If dtb Is Nothing Then dtb = New DataTable
                 For i As Integer = 0 To names.Count - 1
-                    If dtb.Columns.Contains(names(i)) Then Continue For
+                    If dtb.Columns.Contains(names(i)) OrElse rows.Count = 0 Then Continue For
                     Dim intCol As Integer = i
                     Dim objFirst = rows.Select(Function(r) r(intCol)).FirstOrDefault(Function(v) Not IsDBNull(v))
                     dtb.Columns.Add(names(i), If(TypeOf objFirst Is Long OrElse TypeOf objFirst Is Integer OrElse
