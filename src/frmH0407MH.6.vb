@@ -330,7 +330,7 @@ Partial Public Class frmH0407MH
 
             '部門のサイズ区分は現在未使用（常に０）
             Call subSet_MeisaiArray(intMRow, gobjSYOHN.mudtSYOHN(0), gobjBumon.mudtBUMON(0).mintSIZEKUBN)
-            Return ""
+            Return strErr
         End With
     End Function
 

@@ -109,7 +109,19 @@ Public Module Ui
         Pump(50)
         Process.Start("xdotool", strKeys).WaitForExit()
         Pump(300)
+        ' A key handled by the main loop may open a dialog; these calls then run inside the
+        ' dialog's own loop, and the code after the dialog (focus moves, registration) has not run
+        ' yet even when the dialog was answered: pump until the UI thread is out of it.
+        For i = 1 To 250
+            If Not InDialog() Then Exit For
+            Pump(20)
+        Next
     End Sub
+
+    ''' <summary>True while the UI thread runs a dialog's message loop (a second Application.RunLoop).</summary>
+    Private Function InDialog() As Boolean
+        Return Run(Function() New StackTrace().GetFrames().Count(Function(f) f.GetMethod().Name = "RunLoop") > 1)
+    End Function
 
     Public Function Find(Of T As Control)(parent As Control, name As String) As T
         Return CType(parent.Controls.Find(name, True).Single(), T)

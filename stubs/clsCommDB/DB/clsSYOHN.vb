@@ -1,6 +1,8 @@
 ' Stand-in for the maker's product master class clsSYOHN.mclsSYOHN (table SYOHN), written for
 ' this project: only the members the program calls. A product is kept per company, store and code
-' (the JAN code).
+' (the JAN code). When the company keeps its products for all stores (KAISYA.SYOHN_TENPO_LOCK 1)
+' they are kept under store 0, and fnc商品_get reads store 0 whatever store it is given: the
+' program hands it the slip's store and leaves the lock to this class.
 Namespace Global.clsSYOHN
 
     Public Class mclsSYOHN
@@ -59,8 +61,9 @@ Namespace Global.clsSYOHN
             mudtSYOHN = New Data() {clsCommDB.DBKit.Cleared(Of Data)()}
         End Sub
 
-        ''' <summary>Reads the product keyed by mudtSYOHN(0).mintKAISYA, mintTENPO and mlngCD into
-        ''' element 0. False (keys kept, the rest cleared) when missing or on error.</summary>
+        ''' <summary>Reads the product keyed by mudtSYOHN(0).mintKAISYA, mintTENPO (0 under the
+        ''' company's store lock) and mlngCD into element 0. False (keys kept, the rest cleared)
+        ''' when missing or on error.</summary>
         Public Function fnc商品_get() As Boolean
             Dim udtKey As Data = mudtSYOHN(0)
             mudtSYOHN(0) = clsCommDB.DBKit.Cleared(Of Data)()
@@ -69,7 +72,8 @@ Namespace Global.clsSYOHN
             mudtSYOHN(0).mlngCD = udtKey.mlngCD
             Try
                 Using c = clsCommDB.DBKit.Cmd(mobjCommDB.mcnnMate,
-                        "SELECT * FROM SYOHN WHERE KAISYA = @KAISYA AND TENPO = @TENPO AND CD = @CD",
+                        "SELECT * FROM SYOHN WHERE KAISYA = @KAISYA AND CD = @CD AND TENPO = CASE WHEN" &
+                        " (SELECT SYOHN_TENPO_LOCK FROM KAISYA WHERE KAISYA = @KAISYA) = 1 THEN 0 ELSE @TENPO END",
                         "@KAISYA", udtKey.mintKAISYA, "@TENPO", udtKey.mintTENPO, "@CD", udtKey.mlngCD), rdr = c.ExecuteReader()
                     If Not rdr.Read() Then Return False
                     mudtSYOHN(0) = clsCommDB.DBKit.ReadStruct(rdr, mudtSYOHN(0))
