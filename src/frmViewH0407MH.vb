@@ -32,7 +32,7 @@ Public Class frmViewH0407MH
 
     '印刷して Yes で閉じる
     Private Sub btnPrint_Click(sender As Object, e As EventArgs) Handles btnPrint.Click
-        If Viewer1.Document.Print(False, False, False) Then
+        If Viewer1.Document.Print() Then
             Me.DialogResult = DialogResult.Yes
         End If
     End Sub

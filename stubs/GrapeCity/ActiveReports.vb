@@ -246,7 +246,7 @@ Namespace Global.GrapeCity.ActiveReports.Document
         Public ReadOnly Property Pages As New Global.GrapeCity.ActiveReports.Document.Section.PagesCollection
 
         ''' <summary>Prints every page through Printer (no dialogs here); False when there is none.</summary>
-        Public Function Print(showPrintDialog As Boolean, showPrintProgressDialog As Boolean, usePrintingThread As Boolean) As Boolean
+        Public Function Print() As Boolean
             If Pages.Count = 0 Then Return False
             Printer.subPrint(Pages)
             Return True

@@ -54,8 +54,7 @@ Namespace Global.clsCommDB
             Dim blnNew As Boolean = Not IO.File.Exists(strDB)
             mcnnMate.ConnectionString = "Data Source=" & strDB
             If blnNew Then
-                mcnnMate.Open()
-                Using cmd As New Mono.Data.Sqlite.SqliteCommand(IO.File.ReadAllText(IO.Path.Combine(mstrAplPath, C_FILE_SCHEMA)), mcnnMate)
+                Using cmd = DBKit.Cmd(mcnnMate, IO.File.ReadAllText(IO.Path.Combine(mstrAplPath, C_FILE_SCHEMA)))
                     cmd.ExecuteNonQuery()
                 End Using
                 mcnnMate.Close()
@@ -73,17 +72,10 @@ Namespace Global.clsCommDB
         ''' <summary>Takes the next slip number of the company from DENPSEQ into mintIdotzSEQ_999
         ''' (1 after 99999999).</summary>
         Public Sub pfcGetIdotzSEQ_999()
-            Dim intKaisya As Integer = CInt(Val(Xml初期設定.Xml会社))
-            If mcnnMate.State <> ConnectionState.Open Then mcnnMate.Open()
-            Using tr = mcnnMate.BeginTransaction()
-                Dim cmd As New Mono.Data.Sqlite.SqliteCommand("INSERT OR IGNORE INTO DENPSEQ (KAISYA, IDOTZ_SEQ) VALUES (@K, 0)", mcnnMate, tr)
-                cmd.Parameters.AddWithValue("@K", intKaisya)
-                cmd.ExecuteNonQuery()
-                cmd.CommandText = "UPDATE DENPSEQ SET IDOTZ_SEQ = CASE WHEN IDOTZ_SEQ >= 99999999 THEN 1 ELSE IDOTZ_SEQ + 1 END WHERE KAISYA = @K"
-                cmd.ExecuteNonQuery()
-                cmd.CommandText = "SELECT IDOTZ_SEQ FROM DENPSEQ WHERE KAISYA = @K"
+            Using cmd = DBKit.Cmd(mcnnMate, "INSERT INTO DENPSEQ (KAISYA, IDOTZ_SEQ) VALUES (@K, 1) ON CONFLICT (KAISYA) DO UPDATE" &
+                    " SET IDOTZ_SEQ = CASE WHEN IDOTZ_SEQ >= 99999999 THEN 1 ELSE IDOTZ_SEQ + 1 END RETURNING IDOTZ_SEQ",
+                    "@K", CInt(Val(Xml初期設定.Xml会社)))
                 mintIdotzSEQ_999 = CInt(cmd.ExecuteScalar())
-                tr.Commit()
             End Using
         End Sub
 

@@ -6,15 +6,10 @@ Namespace Global.clsCommDB
 
         ''' <summary>Runs a SELECT with values bound as @p0, @p1 …, opening the connection when needed.</summary>
         Friend Function DlgQuery(cnn As Mono.Data.Sqlite.SqliteConnection, strSQL As String, ParamArray vals() As Object) As DataTable
-            If cnn.State <> ConnectionState.Open Then cnn.Open()
             Dim dtb As New DataTable
-            Using cmd As New Mono.Data.Sqlite.SqliteCommand(strSQL, cnn)
-                For i As Integer = 0 To vals.Length - 1
-                    cmd.Parameters.AddWithValue("@p" & i, vals(i))
-                Next
-                Using da As New Mono.Data.Sqlite.SqliteDataAdapter(cmd)
-                    da.Fill(dtb)
-                End Using
+            Dim args = vals.SelectMany(Function(v, i) New Object() {"@p" & i, v}).ToArray()
+            Using cmd = DBKit.Cmd(cnn, strSQL, args), da As New Mono.Data.Sqlite.SqliteDataAdapter(cmd)
+                da.Fill(dtb)
             End Using
             Return dtb
         End Function
