@@ -101,7 +101,7 @@ Partial Public Class frmH0407MH
         ' GetVersionInfo throws if clsCommDB.dll is not in gstrAPL_PATH, so loading the form then
         ' fails.
         Dim vinfo As System.Diagnostics.FileVersionInfo = System.Diagnostics.FileVersionInfo.GetVersionInfo(IO.Path.Combine(gstrAPL_PATH, "clsCommDB.dll"))
-        If Val(vinfo.ProductVersion.Replace(".", String.Empty)) >= 2050 Then
+        If New Version(vinfo.ProductMajorPart, vinfo.ProductMinorPart, vinfo.ProductBuildPart, vinfo.ProductPrivatePart) >= New Version(2, 0, 5, 0) Then
             If gobjCommDB.gintSYS_TYPE = 1 Then mblnModeASP = True    'ASP版
         End If
 

@@ -70,7 +70,7 @@ Partial Public Class frmH0407MH
     Private Sub txt振替種別_Validated(sender As Object, e As EventArgs) Handles txt振替種別.Validated
 
         lbl振替種別NM.Text = fncGetNM_MyTable(gdtbSNAME, fncCheck_CInt(txt振替種別.Text))
-        lblTenpoNM.Refresh()
+        lbl振替種別NM.Refresh()
 
     End Sub
 
@@ -615,8 +615,8 @@ Partial Public Class frmH0407MH
 #Region " 振替種別 "
 
     Private Sub cbo振替種別_DropDown(sender As Object, e As EventArgs) Handles cbo振替種別.DropDown
-        ' The combo is widened over the name label while open so full names show. Closing or
-        ' committing a choice subtracts the same width.
+        ' The combo is widened over the name label while open so full names show. Closing the
+        ' list subtracts the same width.
         cbo振替種別.Width += lbl振替種別NM.Width
     End Sub
 
@@ -638,7 +638,6 @@ Partial Public Class frmH0407MH
         txt振替種別.Text = gdtbSNAME.Rows(cbo振替種別.SelectedIndex).Item("CD").ToString
         lbl振替種別NM.Text = gdtbSNAME.Rows(cbo振替種別.SelectedIndex).Item("NM").ToString
 
-        cbo振替種別.Width -= lbl振替種別NM.Width
         If txtTenpo.Enabled = True Then
             txtTenpo.Focus()
         Else
@@ -666,7 +665,6 @@ Partial Public Class frmH0407MH
         txtTenpo.Text = gdtbTENPO.Rows(cboTenpo.SelectedIndex).Item("CD").ToString
         lblTenpoNM.Text = gdtbTENPO.Rows(cboTenpo.SelectedIndex).Item("NM").ToString
 
-        cboTenpo.Width -= lblTenpoNM.Width
         txtTanto.Focus()
 
     End Sub
@@ -690,7 +688,6 @@ Partial Public Class frmH0407MH
         txtTanto.Text = gdtbTANTO.Rows(cboTanto.SelectedIndex).Item("CD").ToString
         lblTantoNM.Text = gdtbTANTO.Rows(cboTanto.SelectedIndex).Item("NM").ToString
 
-        cboTanto.Width -= lblTantoNM.Width
         txtBiko.Focus()
 
     End Sub

@@ -51,6 +51,7 @@ Partial Public Class frmH0407MH
                         e.Handled = True
 
                     End If
+                    objF.Dispose()
 
                 End If
 
@@ -88,6 +89,7 @@ Partial Public Class frmH0407MH
 
 
                 End If
+                objF.Dispose()
         End Select
     End Sub
 

@@ -88,6 +88,10 @@ Partial Public Class frmH0407MH
             End If
 
             str = ctl.Text
+            ' The typed character replaces the selection, so the text is counted as it will be
+            ' after this keystroke.
+            Dim txtEdit As TextBoxBase = ctl.Controls.OfType(Of TextBoxBase)().FirstOrDefault()
+            If txtEdit IsNot Nothing Then str = str.Remove(txtEdit.SelectionStart, txtEdit.SelectionLength).Insert(txtEdit.SelectionStart, e.KeyChar)
 
             '小数点より前の文字を取得
             i = str.IndexOf("."c)
@@ -95,8 +99,7 @@ Partial Public Class frmH0407MH
                 str = str.Substring(0, i)
             End If
 
-            ' Digits are counted on the text before this keystroke, without decimals or
-            ' separators: "1,234.5" counts as 4.
+            ' Digits are counted without decimals or separators: "1,234.5" counts as 4.
             str = str.Replace(",", "") '三桁区切りを削除
 
             '整数部の桁数が最大値の桁数を超えたら入力を無効

@@ -219,11 +219,11 @@ Module modMyTool
 
         'フォームの初期表示
         '数値コントロール
-        blnExist = IsDate(Format(CInt(Replace(ctrl.Text, "/", "")), "0000/00/00"))
-        ' The text must be digits once "/" is removed, read as yyyyMMdd, or CInt throws. A value
+        blnExist = IsDate(Format(Val(Replace(ctrl.Text, "/", "")), "0000/00/00"))
+        ' The text without "/" is read as yyyyMMdd; text with no leading digits reads as 0. A value
         ' that is not a valid date falls back to gintSTART_Date.
         If blnExist Then
-            objForm.mclMCalender1.SelectionEnd = Format(Format(CInt(Replace(ctrl.Text, "/", "")), "0000/00/00"), "")
+            objForm.mclMCalender1.SelectionEnd = Format(Format(Val(Replace(ctrl.Text, "/", "")), "0000/00/00"), "")
         Else
             objForm.mclMCalender1.SelectionEnd = Format(gintSTART_Date, "0000/00/00")
         End If
@@ -236,6 +236,7 @@ Module modMyTool
         End If
 
         subShowCalendar = objForm.mblnOutFlag
+        objForm.Dispose()
  
     End Function
 
@@ -325,8 +326,6 @@ Module modMyTool
         If strErr = "" OrElse blnChk_Cancel Then
             'エラーなし、またはキャンセル指定の場合はメッセージを表示しない
         Else
-            strErr = "商品コードのチェックディジット エラー"
-
             MessageBox.Show(strErr, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End If
 
@@ -359,8 +358,8 @@ Module modMyTool
         intOriginal = strSorce.Length
 
         ' Drops one character at a time from the end until the byte count fits. "あいう" (6 bytes) at
-        ' width 5 gives "あい". An empty string skips the loop and comes back as "".
-        For i = intOriginal To 1 Step -1
+        ' width 5 gives "あい"; a width below the first character's bytes gives "".
+        For i = intOriginal To 0 Step -1
             strData = strSorce.Substring(0, i)
             intLen = Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(strData)
             If intLen <= intWidth Then Exit For

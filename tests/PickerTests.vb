@@ -193,7 +193,11 @@ Public Class PickerTests
         Answer(Cancel)
         MouseOn("lblDDate")
         Assert.Equal({"20261340", "txtDDate"}, {Txt("txtDDate"), Active()})
-        Assert.Equal({"2026/03/15", Today.ToString("yyyy/MM/dd"), "2026/03/20", "2026/01/01"}.Select(Function(d) "年月日の選択:" & d & " Monday"), Shown)
+        Ui.Keys("key ctrl+a BackSpace") : Ui.Keys("type /")
+        Answer(Cancel)
+        Press("key Home")
+        Assert.Equal({"/", "txtDDate"}, {Txt("txtDDate"), Active()})
+        Assert.Equal({"2026/03/15", Today.ToString("yyyy/MM/dd"), "2026/03/20", "2026/01/01", "2026/01/01"}.Select(Function(d) "年月日の選択:" & d & " Monday"), Shown)
     End Sub
 
     <Fact>

@@ -78,10 +78,14 @@ Public Class StartTests
         Ui.Keys("type 9") : Ui.Keys("key Return")
         Assert.Equal("未登録", Ctl(Of Label)("lblTenpoNM").Text)
         Focus("cboTanto")
+        ' the combo is widened while its list is open and keeps its own width once a choice is made
+        Dim intWidth As Integer = Ui.Run(Function() Ctl(Of ComboBox)("cboTanto").Width), intChosen As Integer = -1
+        Ui.Run(Sub() AddHandler Ctl(Of ComboBox)("cboTanto").SelectionChangeCommitted, Sub() intChosen = Ctl(Of ComboBox)("cboTanto").Width)
         Dim rc As Rectangle = Ui.Run(Function() Ctl(Of ComboBox)("cboTanto").RectangleToScreen(Ctl(Of ComboBox)("cboTanto").ClientRectangle))
         Ui.Keys("mousemove " & rc.Right - 6 & " " & rc.Top + rc.Height \ 2 & " click 1 sleep 0.5 mousemove " & rc.Left + 20 & " " & rc.Bottom + rc.Height * 3 \ 2 & " click 1")
         Assert.Equal("2", Ctl(Of Control)("txtTanto").Text)
         Assert.Equal(Query("SELECT NM FROM TANTO WHERE CD = 2").Rows(0)(0), Ctl(Of Label)("lblTantoNM").Text)
+        Assert.Equal(intWidth, intChosen)
     End Sub
 
     <Fact>
