@@ -210,12 +210,12 @@ Partial Public Class frmH0407MH
                 End If
 
             End With
-            mblnFkeyUse(1) = True
-            mblnFkeyUse(3) = True
-            mblnFkeyUse(6) = True
-            mblnFkeyUse(7) = True
-            mblnFkeyUse(8) = True
-            mblnFkeyUse(9) = True
+            mblnFkeyUse(F終了) = True
+            mblnFkeyUse(F中止) = True
+            mblnFkeyUse(F新規) = True
+            mblnFkeyUse(F変更) = True
+            mblnFkeyUse(F削除) = True
+            mblnFkeyUse(F印刷) = True
             ' Search is only offered in change and delete mode; the F11 handler does nothing in
             ' 新規.
             If genmMode = 処理Mode.新規 Then
@@ -262,9 +262,8 @@ Partial Public Class frmH0407MH
                 ''ｼﾌﾄ　Down
                 CntFP.cntsubFP_Disp(2)
 
-            ' Key codes 112 to 135 are F1 to F24. Subtracting Keys.F1 - 1 (111) gives the key
-            ' number, e.g. F12 (123) becomes 12.
-            Case 112 To 135
+            ' Subtracting Keys.F1 - 1 gives the key number, e.g. F12 becomes 12.
+            Case Keys.F1 To Keys.F24
                 ''Ｆキー　Down
                 CntFP.cntFkey_Down_Chk(e.KeyCode - (Keys.F1 - 1))
 
@@ -317,7 +316,7 @@ Partial Public Class frmH0407MH
         If e = False Then
             mblnChk_Cancel = False
             NnsTextBox.NnsTextBox.NnsExitCheckSh = True
-        ElseIf (1 = intI) Or (3 = intI) Or (F担当 = intI) Then    ''#16
+        ElseIf (F終了 = intI) Or (F中止 = intI) Or (F担当 = intI) Then    ''#16
             NnsTextBox.NnsTextBox.NnsExitCheckSh = False
             mblnChk_Cancel = True
         End If
@@ -337,16 +336,16 @@ Partial Public Class frmH0407MH
         Dim blnRtn As Boolean
 
         Select Case e
-            Case 1
+            Case F終了
                 Me.Close()
 
-            Case 3
+            Case F中止
                 Call sub画面初期化(False)
                 CntFP.mcntFPstrMsg = ""
                 CntFP.cntsubFP_Disp(5)
                 Call subSetFocus_KeyControl()
 
-            Case 6
+            Case F新規
                 '新規
                 genmMode = 処理Mode.新規
                 Call sub処理区分画面設定(genmMode)
@@ -355,7 +354,7 @@ Partial Public Class frmH0407MH
                 mblnFkeyUse(F検索) = False
                 Call subFkey_Function()
 
-            Case 7
+            Case F変更
                 ''#1 パスワードチェック
                 frmPassW = Nothing
                 If 0 < gintIni伝票変更Pass Then
@@ -377,7 +376,7 @@ Partial Public Class frmH0407MH
 
                 End If
 
-            Case 8 ''削除
+            Case F削除 ''削除
 
                 frmPassW = Nothing
                 If 0 < gintIni伝票変更Pass Then
@@ -396,7 +395,7 @@ Partial Public Class frmH0407MH
 
                 End If
 
-            Case 9
+            Case F印刷
                 ''印刷チェック
                 intRTN = F検索
                 If genmMode = 処理Mode.新規 Then
@@ -434,7 +433,7 @@ Partial Public Class frmH0407MH
 
                 Call subSetFocus_KeyControl()
 
-            Case 11
+            Case F検索
                 '検索
 
                 If genmMode = 処理Mode.変更 Or genmMode = 処理Mode.削除 Then
@@ -451,7 +450,7 @@ Partial Public Class frmH0407MH
 
                 End If
 
-            Case 12
+            Case F実行
                 ' fnc実行処理 sets mblnDoubleAction at its start, so a second F12 while the first run
                 ' is still showing messages returns here. It is cleared after the call below and
                 ' by sub画面初期化.
@@ -471,13 +470,13 @@ Partial Public Class frmH0407MH
                 End If
                 mblnDoubleAction = False    ''#9
 
-            Case 13
+            Case F担当
                 ''ＦＫey検索は「担当者コード」より入力する
                 mblnChk_Cancel = False                 ''エンターキーを押してから処理→ヘッダフォーカスロスト
                 fnc検索ByMasterGet(-14, Nothing)
                 CntFP.cntsubFP_Disp(1)
 
-            Case 15
+            Case F印刷ｸﾘｱ
                 ''印刷済フラグを落とす（印刷してません）
                 strMsg = "伝票印刷対象となっているデータを" & vbCrLf & _
                          "　　印刷対象外に変更します。よろしいですか？"
@@ -498,7 +497,7 @@ Partial Public Class frmH0407MH
                 CntFP.cntsubFP_Disp(1)
 
 
-            Case 17
+            Case F設定
                 ''CD設定
                 frmCDSetting = New frmH0407MH_設定      ''#13
 
@@ -630,13 +629,13 @@ Partial Public Class frmH0407MH
         Select Case enmMode
             Case 処理Mode.新規
                 ''処理区分－＞F3重点
-                mblnFkeyUse(1) = False
-                mblnFkeyUse(3) = True
+                mblnFkeyUse(F終了) = False
+                mblnFkeyUse(F中止) = True
 
-                mblnFkeyUse(6) = False
-                mblnFkeyUse(7) = False
-                mblnFkeyUse(8) = False
-                mblnFkeyUse(9) = False
+                mblnFkeyUse(F新規) = False
+                mblnFkeyUse(F変更) = False
+                mblnFkeyUse(F削除) = False
+                mblnFkeyUse(F印刷) = False
 
                 mblnFkeyUse(F検索) = False
                 mblnFkeyUse(F実行) = True
@@ -646,13 +645,13 @@ Partial Public Class frmH0407MH
 
             Case 処理Mode.変更, 処理Mode.削除
                 ''処理区分－＞F3重点
-                mblnFkeyUse(1) = False
-                mblnFkeyUse(3) = True
+                mblnFkeyUse(F終了) = False
+                mblnFkeyUse(F中止) = True
 
-                mblnFkeyUse(6) = False
-                mblnFkeyUse(7) = False
-                mblnFkeyUse(8) = False
-                mblnFkeyUse(9) = True
+                mblnFkeyUse(F新規) = False
+                mblnFkeyUse(F変更) = False
+                mblnFkeyUse(F削除) = False
+                mblnFkeyUse(F印刷) = True
 
                 mblnFkeyUse(F検索) = False
                 mblnFkeyUse(F実行) = True

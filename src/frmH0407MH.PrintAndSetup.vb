@@ -445,50 +445,50 @@ Partial Public Class frmH0407MH
             .mcntFP_Init()
             '処理なし(false)処理あり（true）をセット
             .mcntFPintF_FUNC(0) = True 'F0
-            .mcntFPintF_FUNC(1) = True 'F1
+            .mcntFPintF_FUNC(F終了) = True 'F1
 
-            .mcntFPstrL_NAME(1) = "F1"
-            .mcntFPstrB_NAME(1) = "終了"
-            .mcntFPcolBColor(1) = Color.LightCoral
-            .mcntFPcolFColor(1) = Color.Black
+            .mcntFPstrL_NAME(F終了) = "F1"
+            .mcntFPstrB_NAME(F終了) = "終了"
+            .mcntFPcolBColor(F終了) = Color.LightCoral
+            .mcntFPcolFColor(F終了) = Color.Black
 
-            .mcntFPintF_FUNC(3) = False
-            .mcntFPstrL_NAME(3) = "F3"
-            .mcntFPstrB_NAME(3) = "中止"
-            .mcntFPcolBColor(3) = Color.LightPink
-            .mcntFPcolFColor(3) = Color.Red
+            .mcntFPintF_FUNC(F中止) = False
+            .mcntFPstrL_NAME(F中止) = "F3"
+            .mcntFPstrB_NAME(F中止) = "中止"
+            .mcntFPcolBColor(F中止) = Color.LightPink
+            .mcntFPcolFColor(F中止) = Color.Red
 
 
             '------Fｷｰ情報
-            .mcntFPintF_FUNC(5) = False
-            .mcntFPstrL_NAME(5) = "F5"
-            .mcntFPstrB_NAME(5) = ""
-            .mcntFPcolBColor(5) = gcolBフリー
-            .mcntFPcolFColor(5) = gcolFフリー
+            .mcntFPintF_FUNC(Fフリー) = False
+            .mcntFPstrL_NAME(Fフリー) = "F5"
+            .mcntFPstrB_NAME(Fフリー) = ""
+            .mcntFPcolBColor(Fフリー) = gcolBフリー
+            .mcntFPcolFColor(Fフリー) = gcolFフリー
 
-            .mcntFPintF_FUNC(6) = False
-            .mcntFPstrL_NAME(6) = "F6"
-            .mcntFPstrB_NAME(6) = "新規"
-            .mcntFPcolBColor(6) = gcolB新規
-            .mcntFPcolFColor(6) = gcolF新規
+            .mcntFPintF_FUNC(F新規) = False
+            .mcntFPstrL_NAME(F新規) = "F6"
+            .mcntFPstrB_NAME(F新規) = "新規"
+            .mcntFPcolBColor(F新規) = gcolB新規
+            .mcntFPcolFColor(F新規) = gcolF新規
 
-            .mcntFPintF_FUNC(7) = False
-            .mcntFPstrL_NAME(7) = "F7"
-            .mcntFPstrB_NAME(7) = "変更"
-            .mcntFPcolBColor(7) = gcolB変更
-            .mcntFPcolFColor(7) = gcolF変更
+            .mcntFPintF_FUNC(F変更) = False
+            .mcntFPstrL_NAME(F変更) = "F7"
+            .mcntFPstrB_NAME(F変更) = "変更"
+            .mcntFPcolBColor(F変更) = gcolB変更
+            .mcntFPcolFColor(F変更) = gcolF変更
 
-            .mcntFPintF_FUNC(8) = False
-            .mcntFPstrL_NAME(8) = "F8"
-            .mcntFPstrB_NAME(8) = "削除"
-            .mcntFPcolBColor(8) = gcolB削除
-            .mcntFPcolFColor(8) = gcolF削除
+            .mcntFPintF_FUNC(F削除) = False
+            .mcntFPstrL_NAME(F削除) = "F8"
+            .mcntFPstrB_NAME(F削除) = "削除"
+            .mcntFPcolBColor(F削除) = gcolB削除
+            .mcntFPcolFColor(F削除) = gcolF削除
 
-            .mcntFPintF_FUNC(9) = False
-            .mcntFPstrL_NAME(9) = "F9"
-            .mcntFPstrB_NAME(9) = "印刷"
-            .mcntFPcolBColor(9) = gcolB印字
-            .mcntFPcolFColor(9) = gcolF印字
+            .mcntFPintF_FUNC(F印刷) = False
+            .mcntFPstrL_NAME(F印刷) = "F9"
+            .mcntFPstrB_NAME(F印刷) = "印刷"
+            .mcntFPcolBColor(F印刷) = gcolB印字
+            .mcntFPcolFColor(F印刷) = gcolF印字
 
 
             .mcntFPintF_FUNC(F検索) = False
