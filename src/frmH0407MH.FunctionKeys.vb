@@ -331,7 +331,6 @@ Partial Public Class frmH0407MH
         Dim str印刷SQL As String
         Dim strMsg As String
         Dim msgRTN As DialogResult
-        Dim intRTN As Integer
         Dim frmCDSetting As frmH0407MH_設定        ''#13
         Dim blnRtn As Boolean
 
@@ -397,10 +396,9 @@ Partial Public Class frmH0407MH
 
             Case F印刷
                 ''印刷チェック
-                intRTN = F検索
                 If genmMode = 処理Mode.新規 Then
                     '新規のときは、伝票番号未入力なので全印刷対象件数を読み込む
-                    str印刷SQL = fncMakePrintSQL(intRTN)
+                    str印刷SQL = fncMakePrintSQL(11)
 
                 Else
                     ' In change and delete mode only the slip shown in the grid is printed, so one
@@ -411,7 +409,7 @@ Partial Public Class frmH0407MH
                         MessageBox.Show(strMsg, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Exit Sub
                     Else
-                        str印刷SQL = fncMakeNowSQL(intRTN)
+                        str印刷SQL = fncMakeNowSQL(11)
 
                     End If
 
@@ -420,7 +418,7 @@ Partial Public Class frmH0407MH
                 ' updated after a successful print in 新規 mode, where the print covered all slips
                 ' awaiting print.
                 If fncPrint(str印刷SQL) And genmMode = 処理Mode.新規 Then
-                    fncUpdatePrintFlg(intRTN)
+                    fncUpdatePrintFlg(11)
                 End If
 
                 ''処理終了表示
@@ -483,9 +481,7 @@ Partial Public Class frmH0407MH
                 ' Button2 makes No the default, so Enter alone does not change the print flags.
                 msgRTN = MessageBox.Show(strMsg, "確認", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
                 If msgRTN = DialogResult.Yes Then
-                    intRTN = F検索
-
-                    blnRtn = fncUpdatePrintFlg(intRTN)
+                    blnRtn = fncUpdatePrintFlg(11)
                     If blnRtn = True Then
                         CntFP.mcntFPstrMsg = " 伝票印刷対象データを対象外に変更しました"
                     Else

@@ -21,7 +21,7 @@ Partial Public Class frmH0407MH
                 .intTENPO = fncCheck_CInt(txtTenpo.Text)
                 ' The combo index is offset by 11, so item 0 gives 11 and item 2 gives 13; with
                 ' nothing selected the index is -1 and 10 is sent.
-                .intKUBN = cboKUBUN.SelectedIndex + F検索
+                .intKUBN = cboKUBUN.SelectedIndex + 11
                 ' With blnFullKey False the slip date is keyed as 0 instead of the entered date.
                 .intDDATE = IIf(blnFullKey = True, intDDate, 0)
                 .intDENP = fncCheck_CInt(txtDenp.Text)

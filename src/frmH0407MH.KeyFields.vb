@@ -469,14 +469,11 @@ Partial Public Class frmH0407MH
 
     Private Sub txt振替種別_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt振替種別.KeyDown
 
-        Dim intMaster_Cateory As Integer
         Dim lngNewSiteCode_CD As Long
 
 
         If e.KeyCode = Keys.Home Then
-
-            intMaster_Cateory = F担当
-            lngNewSiteCode_CD = fnc検索ByMasterGet(intMaster_Cateory, lbl振替種別NM)
+            lngNewSiteCode_CD = fnc検索ByMasterGet(13, lbl振替種別NM)
 
             ' -1 means nothing was picked. The name is then refreshed from whatever code is
             ' already typed.
@@ -494,13 +491,10 @@ Partial Public Class frmH0407MH
 
     Private Sub txt振替種別_DoubleClick(sender As Object, e As EventArgs) Handles txt振替種別.DoubleClick, lbl振替種別.Click
 
-        Dim intMaster_Cateory As Integer
         Dim lngNewSiteCode_CD As Long
 
         If txt振替種別.Enabled = True Then
-
-            intMaster_Cateory = F担当
-            lngNewSiteCode_CD = fnc検索ByMasterGet(intMaster_Cateory, lbl振替種別NM)
+            lngNewSiteCode_CD = fnc検索ByMasterGet(13, lbl振替種別NM)
 
             If lngNewSiteCode_CD > -1 Then
                 txt振替種別.Text = lngNewSiteCode_CD.ToString
@@ -519,13 +513,10 @@ Partial Public Class frmH0407MH
 
     Private Sub txtTenpo_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtTenpo.KeyDown
 
-        Dim intMaster_Cateory As Integer
         Dim lngNewSiteCode_CD As Long
 
         If e.KeyCode = Keys.Home Then
-
-            intMaster_Cateory = 3
-            lngNewSiteCode_CD = fnc検索ByMasterGet(intMaster_Cateory, lblTenpoNM)
+            lngNewSiteCode_CD = fnc検索ByMasterGet(3, lblTenpoNM)
 
             If lngNewSiteCode_CD > -1 Then
                 txtTenpo.Text = lngNewSiteCode_CD.ToString
@@ -541,13 +532,10 @@ Partial Public Class frmH0407MH
 
     Private Sub txtTenpo_DoubleClick(sender As Object, e As EventArgs) Handles txtTenpo.DoubleClick, lblTenpoCD.Click
 
-        Dim intMaster_Cateory As Integer
         Dim lngNewSiteCode_CD As Long
 
         If txtTenpo.Enabled = True Then
-
-            intMaster_Cateory = 3
-            lngNewSiteCode_CD = fnc検索ByMasterGet(intMaster_Cateory, lblTenpoNM)
+            lngNewSiteCode_CD = fnc検索ByMasterGet(3, lblTenpoNM)
 
             If lngNewSiteCode_CD > -1 Then
                 txtTenpo.Text = lngNewSiteCode_CD.ToString
@@ -566,13 +554,10 @@ Partial Public Class frmH0407MH
 
     Private Sub txtTanto_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtTanto.KeyDown
 
-        Dim intMaster_Cateory As Integer
         Dim lngNewSiteCode_CD As Long
 
         If e.KeyCode = Keys.Home Then
-
-            intMaster_Cateory = 14
-            lngNewSiteCode_CD = fnc検索ByMasterGet(intMaster_Cateory, lblTantoNM)
+            lngNewSiteCode_CD = fnc検索ByMasterGet(14, lblTantoNM)
 
             If lngNewSiteCode_CD > -1 Then
                 txtTanto.Text = lngNewSiteCode_CD.ToString
@@ -588,13 +573,10 @@ Partial Public Class frmH0407MH
 
     Private Sub txtTanto_DoubleClick(sender As Object, e As EventArgs) Handles txtTanto.DoubleClick, lblTantoCD.Click
 
-        Dim intMaster_Cateory As Integer
         Dim lngNewSiteCode_CD As Long
 
         If txtTanto.Enabled = True Then
-
-            intMaster_Cateory = 14
-            lngNewSiteCode_CD = fnc検索ByMasterGet(intMaster_Cateory, lblTantoNM)
+            lngNewSiteCode_CD = fnc検索ByMasterGet(14, lblTantoNM)
 
             If lngNewSiteCode_CD > -1 Then
                 txtTanto.Text = lngNewSiteCode_CD.ToString

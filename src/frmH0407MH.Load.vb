@@ -15,10 +15,7 @@ Partial Public Class frmH0407MH
 
     '共通キー===============================================
     Private mblnFkeyUse(24) As Boolean '(0:未使用,1:使用中)
-    ''' <summary>
-    ''' The upper bound is F検索 - 1, so the array holds F検索 elements from index 0.
-    ''' </summary>
-    Private mctrlKey(F検索 - 1) As System.Windows.Forms.Control '最終フォーカスコントロール格納
+    Private mctrlKey(10) As System.Windows.Forms.Control '最終フォーカスコントロール格納
     Private mblnDoubleAction As Boolean = False '//ダブルアクションフラグ
     Private mblnModeASP As Boolean = False
 

@@ -206,10 +206,9 @@ Partial Public Class frmH0407MH
             .mudtKey.intKAISYA = gintIni会社
             .mudtKey.intS_DATE = fncCheck_CInt(txtSDate.Text)
             .mudtKey.intTENPO = fncCheck_CInt(txtTenpo.Text)
-            ' The combo index is shifted by F検索 to get the slip class code (index 0 gives 11,
-            ' index 1 gives 12); the search dialog result is shifted back by the same constant, so
-            ' both places must change together.
-            .mudtKey.intKUBN = cboKUBUN.SelectedIndex + F検索
+            ' The combo index is shifted by 11 to get the slip class code (index 0 gives 11,
+            ' index 1 gives 12); the search dialog result is shifted back by the same amount.
+            .mudtKey.intKUBN = cboKUBUN.SelectedIndex + 11
             .mudtKey.intATEN = 0
             .mudtKey.intDDATE = fncCheck_CInt(txtDDate.Text)
             .mudtKey.intDENP = fncCheck_CInt(txtDenp.Text)
@@ -577,7 +576,7 @@ Partial Public Class frmH0407MH
             .gintInMode = 1
             .gintInDenpNo = 38 '振替
             .gintInIKaisya = gintIni会社
-            .gintIn区分 = cboKUBUN.SelectedIndex + F検索
+            .gintIn区分 = cboKUBUN.SelectedIndex + 11
             .gintIn処理日付 = 0
             .gintIn伝票日付 = 0
             .gintIn店舗 = fncCheck_CInt(txtTenpo.Text)
@@ -599,7 +598,7 @@ Partial Public Class frmH0407MH
 
                 ' Reverses the shift used when the key is built: a class code of 12 selects combo
                 ' index 1.
-                Me.cboKUBUN.SelectedIndex = .gintOut区分 - F検索
+                Me.cboKUBUN.SelectedIndex = .gintOut区分 - 11
                 ' Zero-padded, so a zero date shows as "0000/00/00".
                 Me.txtSDate.Text = Format(.gintOut処理日付, "0000/00/00")
                 Me.txtDDate.Text = Format(.gintOut伝票日付, "0000/00/00")
