@@ -542,15 +542,15 @@ Partial Public Class frmH0407MH
 
         ' gudt項目Data indexes 2 to 10 each go to one named XML member; a new item needs its own
         ' line here.
-        mXml画面定義.Xml区分 = fncMake1Line(gudt項目Data(2))
-        mXml画面定義.Xml伝票印刷 = fncMake1Line(gudt項目Data(3))
-        mXml画面定義.Xml振替種別 = fncMake1Line(gudt項目Data(4))
-        mXml画面定義.Xml店舗 = fncMake1Line(gudt項目Data(5))
-        mXml画面定義.Xml担当者 = fncMake1Line(gudt項目Data(6))
-        mXml画面定義.Xml備考 = fncMake1Line(gudt項目Data(7))
-        mXml画面定義.Xml処理日付 = fncMake1Line(gudt項目Data(8))
-        mXml画面定義.Xml伝票日付 = fncMake1Line(gudt項目Data(9))
-        mXml画面定義.Xml伝票番号 = fncMake1Line(gudt項目Data(10))
+        mXml画面定義.Xml区分 = fncMake1Line(gudt項目Data(KeyCtrl.区分))
+        mXml画面定義.Xml伝票印刷 = fncMake1Line(gudt項目Data(KeyCtrl.伝票印刷))
+        mXml画面定義.Xml振替種別 = fncMake1Line(gudt項目Data(KeyCtrl.振替種別))
+        mXml画面定義.Xml店舗 = fncMake1Line(gudt項目Data(KeyCtrl.店舗))
+        mXml画面定義.Xml担当者 = fncMake1Line(gudt項目Data(KeyCtrl.担当者))
+        mXml画面定義.Xml備考 = fncMake1Line(gudt項目Data(KeyCtrl.備考))
+        mXml画面定義.Xml処理日付 = fncMake1Line(gudt項目Data(KeyCtrl.処理日付))
+        mXml画面定義.Xml伝票日付 = fncMake1Line(gudt項目Data(KeyCtrl.伝票日付))
+        mXml画面定義.Xml伝票番号 = fncMake1Line(gudt項目Data(KeyCtrl.伝票番号))
 
         ' シリアル化し、XMLファイルに書き込む
         xs.Serialize(sw, mXml画面定義)

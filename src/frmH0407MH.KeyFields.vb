@@ -240,25 +240,25 @@ Partial Public Class frmH0407MH
         ' from 2 to 10.
         Dim intLoop As Integer
 
-        For intLoop = 2 To 10
+        For intLoop = KeyCtrl.区分 To KeyCtrl.伝票番号
             If gudt項目Data(intLoop).intInit > 0 Or bln初期化 = True Then
 
                 mblnChk_Cancel = True
 
                 Select Case intLoop
-                    Case 2      '処理区分
+                    Case KeyCtrl.区分      '処理区分
                         cboKUBUN.SelectedIndex = fncCheck_CInt(gudt項目Data(intLoop).strNewSet)
 
-                    Case 3      '伝票区分
+                    Case KeyCtrl.伝票印刷      '伝票区分
                         ' The default only applies when the box is visible. A hidden box
                         ' always ends up unchecked.
                         chkPrint.Checked = CBool(gudt項目Data(intLoop).strNewSet) And chkPrint.Visible
 
-                    Case 4      '振替種別
+                    Case KeyCtrl.振替種別      '振替種別
                         mctrlKey(intLoop).Text = gudt項目Data(intLoop).strNewSet
                         lbl振替種別NM.Text = ""
 
-                    Case 5      '店舗
+                    Case KeyCtrl.店舗      '店舗
                         ' The value 99999 means no default store, so the code and name are
                         ' left blank.
                         If gintIni処理店舗 <> 99999 Then
@@ -269,11 +269,11 @@ Partial Public Class frmH0407MH
                             lblTenpoNM.Text = ""
                         End If
 
-                    Case 6      '担当者
+                    Case KeyCtrl.担当者      '担当者
                         mctrlKey(intLoop).Text = glngIni担当者.ToString
                         lblTantoNM.Text = fncGetNM_MyTable(gdtbTANTO, glngIni担当者)
 
-                    Case 8, 9   '処理日, 伝票日付
+                    Case KeyCtrl.処理日付, KeyCtrl.伝票日付   '処理日, 伝票日付
                         ' A strNewSet of 0 leaves the date blank. Any other value fills in
                         ' today's date.
                         If fncCheck_CInt(gudt項目Data(intLoop).strNewSet) = 0 Then
@@ -305,7 +305,7 @@ Partial Public Class frmH0407MH
 
         mblnChk_Cancel = True
 
-        For intLoop = 2 To 10
+        For intLoop = KeyCtrl.区分 To KeyCtrl.伝票番号
             If gudt項目Data(intLoop).intFocus > 0 Then
                 mctrlKey(intLoop).Focus()
                 mblnChk_Cancel = False
@@ -313,7 +313,7 @@ Partial Public Class frmH0407MH
             End If
         Next
 
-        mctrlKey(2).Focus()
+        mctrlKey(KeyCtrl.区分).Focus()
         mblnChk_Cancel = False
 
     End Sub
@@ -329,8 +329,8 @@ Partial Public Class frmH0407MH
         Dim strMsg As String = ""
         Dim intLoop As Integer
 
-        For intLoop = 4 To 10
-            If intLoop <> 7 AndAlso mctrlKey(intLoop).Text = "" Then
+        For intLoop = KeyCtrl.振替種別 To KeyCtrl.伝票番号
+            If intLoop <> KeyCtrl.備考 AndAlso mctrlKey(intLoop).Text = "" Then
                 Select Case intLoop - 4
                     Case 0
                         strMsg = "振替種別の入力がありません"
@@ -361,21 +361,21 @@ Partial Public Class frmH0407MH
 
         If "未登録" = fncGetNM_MyTable(gdtbSNAME, CInt(txt振替種別.Text)) Then
             strMsg = "振替種別の登録がありません"
-            intLoop = 4
+            intLoop = KeyCtrl.振替種別
         End If
 
 
         If strMsg = "" AndAlso _
            "未登録" = fncGetNM_MyTable(gdtbTENPO, CInt(txtTenpo.Text)) Then
             strMsg = "店舗番号の登録がありません"
-            intLoop = 5
+            intLoop = KeyCtrl.店舗
         End If
 
 
         If strMsg = "" AndAlso _
            "未登録" = fncGetNM_MyTable(gdtbTANTO, CInt(txtTanto.Text)) Then
             strMsg = "担当者番号の登録がありません"
-            intLoop = 6
+            intLoop = KeyCtrl.担当者
         End If
 
 
@@ -388,7 +388,7 @@ Partial Public Class frmH0407MH
 
 
         ' A slip number of 0 fails with no message.
-        If CInt(mctrlKey(10).Text.Trim) = 0 Then
+        If CInt(mctrlKey(KeyCtrl.伝票番号).Text.Trim) = 0 Then
             Return False
         Else
             Return True
@@ -403,8 +403,8 @@ Partial Public Class frmH0407MH
         Dim strMsg As String = ""
         Dim intLoop As Integer
 
-        For intLoop = 4 To 10
-            If intLoop <> 7 AndAlso mctrlKey(intLoop).Text = "" Then
+        For intLoop = KeyCtrl.振替種別 To KeyCtrl.伝票番号
+            If intLoop <> KeyCtrl.備考 AndAlso mctrlKey(intLoop).Text = "" Then
                 Select Case intLoop - 4
                     Case 0
                         strMsg = "振替種別の入力がありません"

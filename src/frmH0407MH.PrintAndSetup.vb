@@ -418,15 +418,15 @@ Partial Public Class frmH0407MH
 
             ' Indexes 2 to 10 must stay in step with the gudt項目Data indexes used in
             ' subXml_to_項目Data and sub画面項目セット処理. mctrlKey must already hold at least 11 entries.
-            mctrlKey(2) = .cboKUBUN
-            mctrlKey(3) = .chkPrint
-            mctrlKey(4) = .txt振替種別
-            mctrlKey(5) = .txtTenpo
-            mctrlKey(6) = .txtTanto
-            mctrlKey(7) = .txtBiko
-            mctrlKey(8) = .txtSDate
-            mctrlKey(9) = .txtDDate
-            mctrlKey(10) = .txtDenp
+            mctrlKey(KeyCtrl.区分) = .cboKUBUN
+            mctrlKey(KeyCtrl.伝票印刷) = .chkPrint
+            mctrlKey(KeyCtrl.振替種別) = .txt振替種別
+            mctrlKey(KeyCtrl.店舗) = .txtTenpo
+            mctrlKey(KeyCtrl.担当者) = .txtTanto
+            mctrlKey(KeyCtrl.備考) = .txtBiko
+            mctrlKey(KeyCtrl.処理日付) = .txtSDate
+            mctrlKey(KeyCtrl.伝票日付) = .txtDDate
+            mctrlKey(KeyCtrl.伝票番号) = .txtDenp
 
         End With
 
@@ -633,23 +633,23 @@ Partial Public Class frmH0407MH
         ' Index 0 holds the title and index 1 the printer. Items 2 to 10 follow in the same order
         ' as mctrlKey.
         strGetData = Split(mXml画面定義.Xml区分, ",")
-        Call sub各項目定義変換処理(strGetData, 2)
+        Call sub各項目定義変換処理(strGetData, KeyCtrl.区分)
         strGetData = Split(mXml画面定義.Xml伝票印刷, ",")
-        Call sub各項目定義変換処理(strGetData, 3)
+        Call sub各項目定義変換処理(strGetData, KeyCtrl.伝票印刷)
         strGetData = Split(mXml画面定義.Xml振替種別, ",")
-        Call sub各項目定義変換処理(strGetData, 4)
+        Call sub各項目定義変換処理(strGetData, KeyCtrl.振替種別)
         strGetData = Split(mXml画面定義.Xml店舗, ",")
-        Call sub各項目定義変換処理(strGetData, 5)
+        Call sub各項目定義変換処理(strGetData, KeyCtrl.店舗)
         strGetData = Split(mXml画面定義.Xml担当者, ",")
-        Call sub各項目定義変換処理(strGetData, 6)
+        Call sub各項目定義変換処理(strGetData, KeyCtrl.担当者)
         strGetData = Split(mXml画面定義.Xml備考, ",")
-        Call sub各項目定義変換処理(strGetData, 7)
+        Call sub各項目定義変換処理(strGetData, KeyCtrl.備考)
         strGetData = Split(mXml画面定義.Xml処理日付, ",")
-        Call sub各項目定義変換処理(strGetData, 8)
+        Call sub各項目定義変換処理(strGetData, KeyCtrl.処理日付)
         strGetData = Split(mXml画面定義.Xml伝票日付, ",")
-        Call sub各項目定義変換処理(strGetData, 9)
+        Call sub各項目定義変換処理(strGetData, KeyCtrl.伝票日付)
         strGetData = Split(mXml画面定義.Xml伝票番号, ",")
-        Call sub各項目定義変換処理(strGetData, 10)
+        Call sub各項目定義変換処理(strGetData, KeyCtrl.伝票番号)
 
     End Sub
     '------------------------------------------------------------------------------------------------
@@ -685,19 +685,19 @@ Partial Public Class frmH0407MH
 
         '-------画面項目に値をセットする
 
-        Call subSet画面項目属性(2, Me.lbl区分, Me.cboKUBUN)
+        Call subSet画面項目属性(KeyCtrl.区分, Me.lbl区分, Me.cboKUBUN)
         ' chkPrint has no caption label, so Nothing is passed.
-        Call subSet画面項目属性(3, Nothing, Me.chkPrint)
+        Call subSet画面項目属性(KeyCtrl.伝票印刷, Nothing, Me.chkPrint)
 
-        Call subSet画面項目属性(4, Me.lbl振替種別, Me.txt振替種別, Me.lbl振替種別NM)
-        Call subSet画面項目属性(5, Me.lblTenpoCD, Me.txtTenpo, Me.lblTenpoNM)
-        Call subSet画面項目属性(6, Me.lblTantoCD, Me.txtTanto, Me.lblTantoNM)
+        Call subSet画面項目属性(KeyCtrl.振替種別, Me.lbl振替種別, Me.txt振替種別, Me.lbl振替種別NM)
+        Call subSet画面項目属性(KeyCtrl.店舗, Me.lblTenpoCD, Me.txtTenpo, Me.lblTenpoNM)
+        Call subSet画面項目属性(KeyCtrl.担当者, Me.lblTantoCD, Me.txtTanto, Me.lblTantoNM)
 
-        Call subSet画面項目属性(7, Me.lblBiko, Me.txtBiko)
-        Call subSet画面項目属性(8, Me.lblSDate, Me.txtSDate)
+        Call subSet画面項目属性(KeyCtrl.備考, Me.lblBiko, Me.txtBiko)
+        Call subSet画面項目属性(KeyCtrl.処理日付, Me.lblSDate, Me.txtSDate)
 
-        Call subSet画面項目属性(9, Me.lblDDate, Me.txtDDate)
-        Call subSet画面項目属性(10, Me.lblDenp, Me.txtDenp)
+        Call subSet画面項目属性(KeyCtrl.伝票日付, Me.lblDDate, Me.txtDDate)
+        Call subSet画面項目属性(KeyCtrl.伝票番号, Me.lblDenp, Me.txtDenp)
 
 
     End Sub
