@@ -50,8 +50,6 @@ Partial Public Class frmH0407MH
     '   初期処理
     Private Sub subInitDB()
         Dim strReturn As String
-        Dim cboWk As ComboBox
-        Dim intMfNo As Integer
 
         ' Refresh paints the message now, before fncInitDB runs and holds the screen.
         CntFP.mcntFPstrMsg = " 初期情報を取得中・・・  しばらくお待ち下さい"
@@ -69,28 +67,18 @@ Partial Public Class frmH0407MH
         End If
 
         '処理コンボボックス初期化
-        cboWk = cbo振替種別
-        Call subMF_Index_Get_SName(cboWk)                   '振替種別区分名
-        cbo振替種別 = cboWk
+        Call subMF_Index_Get_SName(cbo振替種別)                   '振替種別区分名
 
-        cboWk = cboTenpo
-        Call subMF_Index_Get_Tenpo(cboWk)           '店舗
-        cboTenpo = cboWk
+        Call subMF_Index_Get_Tenpo(cboTenpo)           '店舗
 
-        cboWk = cboTanto
-        Call subMF_Index_Get_Tanto(cboWk)           '担当
-        cboTanto = cboWk
+        Call subMF_Index_Get_Tanto(cboTanto)           '担当
 
-        ' Nothing is passed for 部門 and 仕入先; this form has no combo box for them.
-        cboWk = Nothing
-        Call subMF_Index_Get_Bumon(cboWk)           '部門
-        cboWk = Nothing
-        Call subMF_Index_Get_Siire(cboWk)           '仕入先
-        intMfNo = 3
-        Call subMF_Index_Get_その他名(gdtb季節, intMfNo, Nothing)            '季節
+        ' No combo box is passed for 部門 and 仕入先; this form has none for them.
+        Call subMF_Index_Get_Bumon()           '部門
+        Call subMF_Index_Get_Siire()           '仕入先
+        Call subMF_Index_Get_その他名(gdtb季節, 3)            '季節
 
-        intMfNo = 8
-        Call subMF_Index_Get_その他名(gdtbCOLOR, intMfNo, Nothing)           'カラー
+        Call subMF_Index_Get_その他名(gdtbCOLOR, 8)           'カラー
 
         ''処理プリンタはXMLからセットする
         lblPrinter.Text = fncCheckPrinter(mXml画面定義.XmlMyPrinter.Trim)
@@ -672,7 +660,6 @@ Partial Public Class frmH0407MH
         ''閉じるコントロールのtag 'LostFocus'
 
         Dim blnFlg As Boolean
-        Dim intInputMode As Integer = -14
         Dim lngTanto As Long
         Dim strMsg As String
 
@@ -710,14 +697,14 @@ Partial Public Class frmH0407MH
                         strMsg = "パスワードが違います。担当者入力できません"
                         MessageBox.Show(strMsg, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         mblnERR_On = True
-                        Call fnc検索ByMasterGet(intInputMode, Nothing)
+                        Call fnc検索ByMasterGet(-14, Nothing)
                     End If
                 End If
 
             Else
                 CntHP.mcntHP_NAME(9) = "担当者未登録"
                 mblnERR_On = True
-                Call fnc検索ByMasterGet(intInputMode, Nothing)
+                Call fnc検索ByMasterGet(-14, Nothing)
             End If
         End If
 
@@ -821,7 +808,7 @@ Partial Public Class frmH0407MH
             .mintKaisya = gintIni会社
             .mstrPGMID = gstrPGMID
             ' Last detail index, e.g. 5 grid rows give 4.
-            .mintM_udt_Max = CInt(Me.mrsMeisai.RowCount) - 1
+            .mintM_udt_Max = Me.mrsMeisai.RowCount - 1
 
             ''更新用データの件数を明細の数に合わせる
             .mintMB_udt_Max = .mudtMB.Length - 1
@@ -888,7 +875,6 @@ Partial Public Class frmH0407MH
 
     Private Sub subSetcbo振替種別()
         Dim intWK As Integer = 0
-        Dim intCount As Integer
 
         gstr振替種別 = ""
 
@@ -904,7 +890,6 @@ Partial Public Class frmH0407MH
             .DataSource = gdtbSNAME
             .DisplayMember = "NM"
         End With
-        intCount = gdtbSNAME.Rows.Count
 
         ' Builds the CD list without a trailing comma, e.g. codes 1, 2 and 5 give "1,2,5"; an
         ' empty table leaves "".

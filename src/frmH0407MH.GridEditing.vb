@@ -35,8 +35,7 @@ Partial Public Class frmH0407MH
     Private Sub mrsMeisai_EditingControlShowing(ByVal sender As Object, _
     ByVal e As GrapeCity.Win.MultiRow.EditingControlShowingEventArgs) _
     Handles mrsMeisai.EditingControlShowing
-        Dim ctlMaskedTextBox As Control = e.Control
-        If Not ctlMaskedTextBox Is Nothing Then
+        If Not e.Control Is Nothing Then
             ' Removing before adding keeps one handler per event when the grid reuses the same
             ' editing control.
             RemoveHandler e.Control.KeyDown, AddressOf EditingControl_KeyDown

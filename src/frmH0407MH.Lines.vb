@@ -12,7 +12,6 @@ Partial Public Class frmH0407MH
     Private Sub EditingControl_KeyDown(sender As Object, e As KeyEventArgs)
         ' Keys are ignored while no row is current.
         If mrsMeisai.CurrentRow Is Nothing Then Exit Sub
-        Dim IntRow As Integer = CType(mrsMeisai.CurrentRow, Section).Index
 
         Select Case e.KeyCode
             Case Keys.Left
@@ -99,7 +98,7 @@ Partial Public Class frmH0407MH
 
     Private Sub mrsMeisai_CellValidating(sender As Object, e As CellValidatingEventArgs) Handles mrsMeisai.CellValidating
         Dim intROW As Integer
-        intROW = CType(mrsMeisai.CurrentRow, Section).Index
+        intROW = mrsMeisai.CurrentRow.Index
 
         If fncCheckSet_MrsValue(sender, e) = True Then
 
@@ -120,14 +119,13 @@ Partial Public Class frmH0407MH
     '戻値：True=OK/False=NG
     Private Function fncCheckSet_MrsValue(sender As Object, e As CellValidatingEventArgs) As Boolean
         Dim intROW As Integer
-        intROW = CType(mrsMeisai.CurrentRow, Section).Index
+        intROW = mrsMeisai.CurrentRow.Index
 
         Dim strErr As String = ""
         Dim intSameRow As Integer
         Dim lngJAN As Long
         Dim decDKIN As Decimal
         Dim decUKIN As Decimal
-        Dim intR As Integer
 
         '------------------------------------------------------
         '   エリアのサイズ確認
@@ -170,8 +168,7 @@ Partial Public Class frmH0407MH
                     If intSameRow > -1 Then
                         ' A result above -1 is a 0-based grid row; one is added for the line
                         ' number shown.
-                        intR = intSameRow + 1
-                        strErr = "既に同じ商品コードが " & intR.ToString & "行目に在ります。"
+                        strErr = "既に同じ商品コードが " & (intSameRow + 1).ToString & "行目に在ります。"
                         MessageBox.Show(strErr, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Return False
                     End If

@@ -196,8 +196,6 @@ Partial Public Class frmH0407MH
 
         Dim intDENPR As Integer = 0
 
-        Dim intWorkLen As Integer = 10
-        Dim strWork As String
 
         With gobjIDOTZ
             '伝票支所
@@ -246,12 +244,10 @@ Partial Public Class frmH0407MH
                 gudtMeisai(intRow + 1).intDENPR = intDENPR
 
 
-                strWork = gudtMeisai(intRow + 1).strCOLONAME
                 ' Trimmed to 10 bytes, not characters, so names with double-byte characters keep
                 ' fewer characters.
-                gudtMeisai(intRow + 1).strCOLONAME = fncTrimByteSize(strWork, intWorkLen)
-                strWork = gudtMeisai(intRow + 1).strSIZENAME
-                gudtMeisai(intRow + 1).strSIZENAME = fncTrimByteSize(strWork, intWorkLen)
+                gudtMeisai(intRow + 1).strCOLONAME = fncTrimByteSize(gudtMeisai(intRow + 1).strCOLONAME, 10)
+                gudtMeisai(intRow + 1).strSIZENAME = fncTrimByteSize(gudtMeisai(intRow + 1).strSIZENAME, 10)
 
 
             Next
@@ -284,8 +280,6 @@ Partial Public Class frmH0407MH
         Dim blnRtn As Boolean
         Dim j As Integer
         Dim intLastRow As Integer = 0
-        Dim intJAN_Out_Flag As Integer
-        Dim intJAN_In_Flag As Integer
 
         With gobjSETMF
             .mintKaisya = gintIni会社
@@ -302,9 +296,6 @@ Partial Public Class frmH0407MH
         If intAllBara <= 0 Then Return intAllBara
 
         For j = 1 To intAllBara
-            intJAN_Out_Flag = 0
-            intJAN_In_Flag = 0
-
             With gobjSYOHN
                 .sub商品_Clear_All()
                 With .mudtSYOHN(0)
@@ -369,8 +360,8 @@ Partial Public Class frmH0407MH
                 udtIDOTBC.intGENKA = gobjSYOHN.mudtSYOHN(0).mintGENKA
                 udtIDOTBC.intPRES = gobjSYOHN.mudtSYOHN(0).mintPRES
 
-                udtIDOTBC.intJAN_Out_Flag = intJAN_Out_Flag
-                udtIDOTBC.intJAN_In_Flag = intJAN_In_Flag
+                udtIDOTBC.intJAN_Out_Flag = 0
+                udtIDOTBC.intJAN_In_Flag = 0
 
                 udtIDOTBC.strNAME = gobjSYOHN.mudtSYOHN(0).mstrNM
                 udtIDOTBC.strCOLONAME = gobjSYOHN.mudtSYOHN(0).mstrCOLOR
@@ -429,10 +420,6 @@ Partial Public Class frmH0407MH
                                              , ByVal int端数処理 As Integer _
                                              , ByVal decパーセント歩積み As Decimal _
                                              ) As Decimal
-
-        Dim intRow As Integer = 1
-        Dim decBUDUMIRTNGaku As Decimal = 0
-        Dim blnRtn As Boolean = True
 
         With gobj共通歩積み
             .mdecBUDUMIInData = dec歩積み込額
@@ -635,7 +622,6 @@ Partial Public Class frmH0407MH
     Private Function fnc検索ByMasterGet(ByVal intMaster As Integer, Optional ByVal lblNM As Label = Nothing) As Long
 
         Dim lngOutCode As Long = -1
-        Dim intContorolNoAdd As Integer
 
         ' The dialog object is shared, so both condition sets are cleared on every call; the
         ' height is changed only when condition rows are shown.

@@ -39,7 +39,7 @@ Module modMyTool
                     ' RITU1 applies while ZDATE is 0 or still later than intDate, otherwise RITU2.
                     ' For example, ZDATE 500 with intDate 499 gives RITU1, and intDate 500 gives
                     ' RITU2.
-                    If CBool(.mintZDATE = 0 Or .mintZDATE > intDate) Then
+                    If .mintZDATE = 0 Or .mintZDATE > intDate Then
                         decTax消費税率 = .mdecRITU1
 
                     Else
@@ -108,7 +108,7 @@ Module modMyTool
 
                     ' Same switch as the tax-inclusive side: RITU1 before ZDATE or when ZDATE is
                     ' 0, RITU2 from ZDATE on.
-                    If CBool(.mintZDATE = 0 Or .mintZDATE > intDate) Then
+                    If .mintZDATE = 0 Or .mintZDATE > intDate Then
                         decTax消費税率 = .mdecRITU1
 
                     Else
@@ -310,7 +310,7 @@ Module modMyTool
         Dim strErr As String = ""
 
         ' OrElse keeps an empty string away from CLng. Non-numeric text still throws.
-        If CStr(strJanValue) = "" OrElse CLng(strJanValue) = 0 Then
+        If strJanValue = "" OrElse CLng(strJanValue) = 0 Then
             strErr = "商品コードの入力がありません"
         Else
             gobj共通JAN.mlngInJAN = CLng(strJanValue)
