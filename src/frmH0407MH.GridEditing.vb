@@ -109,7 +109,7 @@ Partial Public Class frmH0407MH
     End Sub
 
     '行を着色する
-    Private Sub ChageRowColor(ByVal intMRow As Integer, ByVal color As System.Drawing.Color)
+    Private Sub ChangeRowColor(ByVal intMRow As Integer, ByVal color As System.Drawing.Color)
         Dim mcc As GrapeCity.Win.MultiRow.Cell
         For Each mcc In mrsMeisai.Rows(intMRow).Cells
 

@@ -469,16 +469,16 @@ Partial Public Class frmH0407MH
 
     Private Sub txt振替種別_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txt振替種別.KeyDown
 
-        Dim lngNewSiteCode_CD As Long
+        Dim lngOutCode As Long
 
 
         If e.KeyCode = Keys.Home Then
-            lngNewSiteCode_CD = fnc検索ByMasterGet(13, lbl振替種別NM)
+            lngOutCode = fnc検索ByMasterGet(13, lbl振替種別NM)
 
             ' -1 means nothing was picked. The name is then refreshed from whatever code is
             ' already typed.
-            If lngNewSiteCode_CD > -1 Then
-                txt振替種別.Text = lngNewSiteCode_CD.ToString
+            If lngOutCode > -1 Then
+                txt振替種別.Text = lngOutCode.ToString
             Else
                 lbl振替種別NM.Text = fncGetNM_MyTable(gdtbSNAME, fncCheck_CInt(txt振替種別.Text))
             End If
@@ -491,13 +491,13 @@ Partial Public Class frmH0407MH
 
     Private Sub txt振替種別_DoubleClick(sender As Object, e As EventArgs) Handles txt振替種別.DoubleClick, lbl振替種別.Click
 
-        Dim lngNewSiteCode_CD As Long
+        Dim lngOutCode As Long
 
         If txt振替種別.Enabled = True Then
-            lngNewSiteCode_CD = fnc検索ByMasterGet(13, lbl振替種別NM)
+            lngOutCode = fnc検索ByMasterGet(13, lbl振替種別NM)
 
-            If lngNewSiteCode_CD > -1 Then
-                txt振替種別.Text = lngNewSiteCode_CD.ToString
+            If lngOutCode > -1 Then
+                txt振替種別.Text = lngOutCode.ToString
                 txtTenpo.Focus()
             Else
                 lbl振替種別NM.Text = fncGetNM_MyTable(gdtbSNAME, fncCheck_CInt(txt振替種別.Text))
@@ -513,13 +513,13 @@ Partial Public Class frmH0407MH
 
     Private Sub txtTenpo_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtTenpo.KeyDown
 
-        Dim lngNewSiteCode_CD As Long
+        Dim lngOutCode As Long
 
         If e.KeyCode = Keys.Home Then
-            lngNewSiteCode_CD = fnc検索ByMasterGet(3, lblTenpoNM)
+            lngOutCode = fnc検索ByMasterGet(3, lblTenpoNM)
 
-            If lngNewSiteCode_CD > -1 Then
-                txtTenpo.Text = lngNewSiteCode_CD.ToString
+            If lngOutCode > -1 Then
+                txtTenpo.Text = lngOutCode.ToString
             Else
                 lblTenpoNM.Text = fncGetNM_MyTable(gdtbTENPO, fncCheck_CInt(txtTenpo.Text))
             End If
@@ -532,13 +532,13 @@ Partial Public Class frmH0407MH
 
     Private Sub txtTenpo_DoubleClick(sender As Object, e As EventArgs) Handles txtTenpo.DoubleClick, lblTenpoCD.Click
 
-        Dim lngNewSiteCode_CD As Long
+        Dim lngOutCode As Long
 
         If txtTenpo.Enabled = True Then
-            lngNewSiteCode_CD = fnc検索ByMasterGet(3, lblTenpoNM)
+            lngOutCode = fnc検索ByMasterGet(3, lblTenpoNM)
 
-            If lngNewSiteCode_CD > -1 Then
-                txtTenpo.Text = lngNewSiteCode_CD.ToString
+            If lngOutCode > -1 Then
+                txtTenpo.Text = lngOutCode.ToString
                 txtTanto.Focus()
             Else
                 lblTenpoNM.Text = fncGetNM_MyTable(gdtbTENPO, fncCheck_CInt(txtTenpo.Text))
@@ -554,13 +554,13 @@ Partial Public Class frmH0407MH
 
     Private Sub txtTanto_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtTanto.KeyDown
 
-        Dim lngNewSiteCode_CD As Long
+        Dim lngOutCode As Long
 
         If e.KeyCode = Keys.Home Then
-            lngNewSiteCode_CD = fnc検索ByMasterGet(14, lblTantoNM)
+            lngOutCode = fnc検索ByMasterGet(14, lblTantoNM)
 
-            If lngNewSiteCode_CD > -1 Then
-                txtTanto.Text = lngNewSiteCode_CD.ToString
+            If lngOutCode > -1 Then
+                txtTanto.Text = lngOutCode.ToString
             Else
                 lblTantoNM.Text = fncGetNM_MyTable(gdtbTANTO, fncCheck_CInt(txtTanto.Text))
             End If
@@ -573,13 +573,13 @@ Partial Public Class frmH0407MH
 
     Private Sub txtTanto_DoubleClick(sender As Object, e As EventArgs) Handles txtTanto.DoubleClick, lblTantoCD.Click
 
-        Dim lngNewSiteCode_CD As Long
+        Dim lngOutCode As Long
 
         If txtTanto.Enabled = True Then
-            lngNewSiteCode_CD = fnc検索ByMasterGet(14, lblTantoNM)
+            lngOutCode = fnc検索ByMasterGet(14, lblTantoNM)
 
-            If lngNewSiteCode_CD > -1 Then
-                txtTanto.Text = lngNewSiteCode_CD.ToString
+            If lngOutCode > -1 Then
+                txtTanto.Text = lngOutCode.ToString
                 txtBiko.Focus()
             Else
                 lblTantoNM.Text = fncGetNM_MyTable(gdtbTANTO, fncCheck_CInt(txtTanto.Text))
@@ -680,7 +680,7 @@ Partial Public Class frmH0407MH
 
     Private Sub txtSDate_DoubleClick(sender As Object, e As EventArgs) Handles txtSDate.DoubleClick
 
-        If subShowCalendar(sender, Me) Then
+        If fncShowCalendar(sender, Me) Then
             txtDDate.Focus()    'setfocusでは入らなかった
         End If
 
@@ -688,7 +688,7 @@ Partial Public Class frmH0407MH
 
     Private Sub lblSDate_Click(sender As Object, e As EventArgs) Handles lblSDate.Click
 
-        If subShowCalendar(txtSDate, Me) Then
+        If fncShowCalendar(txtSDate, Me) Then
             txtDDate.Focus()
         End If
 
@@ -698,7 +698,7 @@ Partial Public Class frmH0407MH
     Private Sub txtSDate_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtSDate.KeyDown
 
         If e.KeyCode = Keys.Home Then
-            If subShowCalendar(sender, Me) Then
+            If fncShowCalendar(sender, Me) Then
                 txtDDate.Focus()    'setfocusでは入らなかった
             End If
 
@@ -711,14 +711,14 @@ Partial Public Class frmH0407MH
 #Region " txt伝票日付 "
 
     Private Sub txtDDate_DoubleClick(sender As Object, e As EventArgs) Handles txtDDate.DoubleClick
-        If subShowCalendar(sender, Me) Then
+        If fncShowCalendar(sender, Me) Then
             txtDenp.Focus()
         End If
     End Sub
 
     Private Sub lblDDate_Click(sender As Object, e As EventArgs) Handles lblDDate.Click
 
-        If subShowCalendar(txtDDate, Me) Then
+        If fncShowCalendar(txtDDate, Me) Then
             txtDenp.Focus()
         End If
 
@@ -727,7 +727,7 @@ Partial Public Class frmH0407MH
     Private Sub txtDDate_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtDDate.KeyDown
 
         If e.KeyCode = Keys.Home Then
-            If subShowCalendar(txtDDate, Me) Then
+            If fncShowCalendar(txtDDate, Me) Then
                 txtDenp.Focus()
             End If
         End If

@@ -194,7 +194,7 @@ Partial Public Class frmH0407MH
                         '色替え なし前提 黄色に色戻し
                         If mrsMeisai.Rows(intROW).Cells(0).Style.BackColor = Color.Orange Then
                             '色変更
-                            ChageRowColor(intROW, Color.GreenYellow)
+                            ChangeRowColor(intROW, Color.GreenYellow)
                             'エラーナッシング
                             gudtMeisai(intROW + 1).intERR = 0
                         End If

@@ -241,14 +241,14 @@ Partial Public Class frmH0407MH
 
         '（部門名称）
 
-        For Each dtbMeisai As DataRow In dtbPrint.Rows
+        For Each drwMeisai As DataRow In dtbPrint.Rows
 
             ' 部門名称
-            dtbMeisai.Item("BUMON_NM") = fncGetNM_MyTable(gdtbBUMON, dtbMeisai.Item("BUMON"))
+            drwMeisai.Item("BUMON_NM") = fncGetNM_MyTable(gdtbBUMON, drwMeisai.Item("BUMON"))
 
             ' 未登録 returned for an unknown code is blanked so nothing is printed for it.
-            If dtbMeisai.Item("BUMON_NM").ToString = "未登録" Then
-                dtbMeisai.Item("BUMON_NM") = ""
+            If drwMeisai.Item("BUMON_NM").ToString = "未登録" Then
+                drwMeisai.Item("BUMON_NM") = ""
             End If
 
 
@@ -256,9 +256,9 @@ Partial Public Class frmH0407MH
             ' query.
             If gblnColorNameType = False Then
                 ' 色名称
-                dtbMeisai.Item("COLOR_NM") = fncGetNM_MyTable(gdtbCOLOR, dtbMeisai.Item("COLONO"))
-                If dtbMeisai.Item("COLOR_NM").ToString = "未登録" Then
-                    dtbMeisai.Item("COLOR_NM") = ""
+                drwMeisai.Item("COLOR_NM") = fncGetNM_MyTable(gdtbCOLOR, drwMeisai.Item("COLONO"))
+                If drwMeisai.Item("COLOR_NM").ToString = "未登録" Then
+                    drwMeisai.Item("COLOR_NM") = ""
                 End If
 
             End If
@@ -269,10 +269,10 @@ Partial Public Class frmH0407MH
             If gblnSizeNameType = False Then
                 '--------------------------------------------------------------------
                 ' サイズ名称
-                dtbMeisai.Item("SIZE_NM") = fncGetSIZE_NM(6, CInt(dtbMeisai.Item("SIZENO")))
+                drwMeisai.Item("SIZE_NM") = fncGetSIZE_NM(6, CInt(drwMeisai.Item("SIZENO")))
 
-                If dtbMeisai.Item("SIZE_NM").ToString = "未登録" Then
-                    dtbMeisai.Item("SIZE_NM") = ""
+                If drwMeisai.Item("SIZE_NM").ToString = "未登録" Then
+                    drwMeisai.Item("SIZE_NM") = ""
                 End If
 
             End If

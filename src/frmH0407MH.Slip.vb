@@ -114,7 +114,7 @@ Partial Public Class frmH0407MH
 
                 '商品マスター検索エラーはGrid の行色を設定
                 If .intERR = 99999999 Then
-                    Call ChageRowColor(intGRow, Color.Orange)
+                    Call ChangeRowColor(intGRow, Color.Orange)
                 End If
 
                 'Grid の色を設定
@@ -192,7 +192,7 @@ Partial Public Class frmH0407MH
 
         Dim intRtn As Integer = 0
         Dim intRow As Integer = 0
-        Dim lngRow As New List(Of ClsIDOT.ClsIDOT.Data_M) '追加分の長さ
+        Dim lstBara As New List(Of ClsIDOT.ClsIDOT.Data_M) '追加分の長さ
 
         Dim intDENPR As Integer = 0
 
@@ -224,11 +224,11 @@ Partial Public Class frmH0407MH
                     gudtMeisai(intRow + 1).intJAN_In_Flag = 0
 
                     ' Only live set rows (intMKUBN = 1) with a non-zero quantity are split; the
-                    ' components collect in lngRow and are stored apart from the set row itself.
+                    ' components collect in lstBara and are stored apart from the set row itself.
                     If gudtMeisai(intRow + 1).intMKUBN = 1 _
                         And gudtMeisai(intRow + 1).decKOSU <> 0 Then
 
-                        intRtn = fncAdd移動バラ(gudtMeisai(intRow + 1), lngRow)
+                        intRtn = fncAdd移動バラ(gudtMeisai(intRow + 1), lstBara)
                         ' On a failed split the loop ends at once, so later rows get neither
                         ' intDENPR nor trimmed names, and the negative code is returned. Otherwise
                         ' the result is 0 or the component count of the last set that was split.
@@ -259,12 +259,12 @@ Partial Public Class frmH0407MH
             ' Sized one larger than the component count, and the components are copied from index
             ' 1, so slot 0 stays empty to match the 1-based detail arrays; 3 components give
             ' length 4 with data at 1..3.
-            .mudtMB = New ClsIDOT.ClsIDOT.Data_M(lngRow.Count) {}
+            .mudtMB = New ClsIDOT.ClsIDOT.Data_M(lstBara.Count) {}
 
             .mudtM = gudtMeisai
 
             '最後に追加分を追加   'Mod-2013.12.16-()
-            lngRow.CopyTo(.mudtMB, 1)
+            lstBara.CopyTo(.mudtMB, 1)
 
         End With
 

@@ -195,7 +195,7 @@ Module modMyTool
 
     End Function
 
-    Public Function subShowCalendar(sender As Object, Optional owner As IWin32Window = Nothing) As Boolean
+    Public Function fncShowCalendar(sender As Object, Optional owner As IWin32Window = Nothing) As Boolean
 
         'カレンダーの表示
 
@@ -235,7 +235,7 @@ Module modMyTool
             ctrl.Text = Format(objForm.mdtmOutDate, "yyyy/MM/dd")
         End If
 
-        subShowCalendar = objForm.mblnOutFlag
+        fncShowCalendar = objForm.mblnOutFlag
         objForm.Dispose()
  
     End Function
@@ -345,22 +345,22 @@ Module modMyTool
         End If
     End Function
 
-    Public Function fncTrimByteSize(ByVal strSorce As String, ByVal intWidth As Integer) As String
+    Public Function fncTrimByteSize(ByVal strSource As String, ByVal intWidth As Integer) As String
         Dim intOriginal As Integer
         Dim intLen As Integer
-        Dim strData As String = strSorce
+        Dim strData As String = strSource
         Dim i As Integer
 
-        If strSorce Is Nothing Then
+        If strSource Is Nothing Then
             Return ""
         End If
 
-        intOriginal = strSorce.Length
+        intOriginal = strSource.Length
 
         ' Drops one character at a time from the end until the byte count fits. "あいう" (6 bytes) at
         ' width 5 gives "あい"; a width below the first character's bytes gives "".
         For i = intOriginal To 0 Step -1
-            strData = strSorce.Substring(0, i)
+            strData = strSource.Substring(0, i)
             intLen = Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(strData)
             If intLen <= intWidth Then Exit For
         Next i
